@@ -3,14 +3,6 @@ Imports System.Text.RegularExpressions
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Wraps a value as a PowerShell single-quoted literal, where a quote is escaped by doubling
-    ''' it, so a'b becomes 'a''b'. Nothing becomes ''.
-    ''' </summary>
-    Private Shared Function QuotePowerShell(ByVal strValue As String) As String
-        If strValue Is Nothing Then strValue = ""
-        Return "'" & strValue.Replace("'", "''") & "'"
-    End Function
 
     ''' <summary>
     ''' Lists the user's addresses without SIP entries, then loads the accepted domains when needed.

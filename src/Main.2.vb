@@ -10,8 +10,13 @@ Partial Public Class Main
     '-----------------------------------------------------------------------------------------------------------------------------
     Private WithEvents btnClearRunScript As System.Windows.Forms.Button
 
-    Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Text = My.Application.Info.ProductName & " V" & My.Application.Info.Version.ToString & " Beta"
+        MyStringBuilder = New System.Text.StringBuilder
+        shtUsersMaxAantalSave = 50
+        ReDim strLanden(245, 1)
+        ReDim strUsersAndPass(shtUsersMaxAantalSave, 1)
+        ReDim ArrayDim2(shtUsersMaxAantalSave, 1)
 
         '-----------------------------------------------------------------------------------------------------------------------------
         '                                             Initialize User Tab
@@ -95,7 +100,7 @@ Partial Public Class Main
         Me.Close()
     End Sub
 
-    Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         debug.Close()
     End Sub
 

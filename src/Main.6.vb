@@ -5,18 +5,6 @@ Imports System.Management.Automation
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Escapes text for use inside a double-quoted PowerShell string by putting the backtick escape
-    ''' before backtick, dollar, straight double quote and the typographic double quotes, which
-    ''' PowerShell also treats as string delimiters. Nothing becomes an empty string. Example: a$b"c
-    ''' becomes a`$b`"c.
-    ''' </summary>
-    Private Function EscapePowerShellString(ByVal value As Object) As String
-        Dim text As String = If(value Is Nothing, "", value.ToString())
-        ' Backtick has to be doubled first. Otherwise the backticks added before $ and " would be
-        ' doubled again and stop escaping them.
-        Return text.Replace("`", "``").Replace("$", "`$").Replace("""", "`""").Replace(ChrW(&H201C), "`" & ChrW(&H201C)).Replace(ChrW(&H201D), "`" & ChrW(&H201D)).Replace("„", "`„")
-    End Function
 
     Private Sub btnResetPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetPass.Click
         If lstResetIdentity.Items.Count < 1 Then
@@ -100,7 +88,7 @@ Partial Public Class Main
 
             ' The same password goes to every listed user. Each user gets three commands in this
             ' order: expiry flag, strong-password flag, then the new password.
-            For Each str In lstResetIdentity.Items
+            For Each str As String In lstResetIdentity.Items
                 If chkResetPassNeverExpires.Checked = True Then
                     ' The dash before UserPrincipalName is an en dash. PowerShell accepts it as a
                     ' parameter dash.
@@ -151,7 +139,7 @@ Partial Public Class Main
     Private Sub btnPermissionAddIdentity_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPermissionAddIdentity.Click
         ' Duplicates are not filtered, so a user added twice gets every command twice. The last
         ' added entry becomes selected, and that is the mailbox the Get button reads.
-        For Each str In lstBoxUserslist.SelectedItems
+        For Each str As String In lstBoxUserslist.SelectedItems
             lstPermissonIdentity.Items.Add(str)
             lstPermissonIdentity.SelectedIndex = lstPermissonIdentity.Items.Count - 1
         Next
@@ -161,7 +149,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub btnPermissionAddTrustee_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPermissionAddTrustee.Click
-        For Each str In lstBoxUserslist.SelectedItems
+        For Each str As String In lstBoxUserslist.SelectedItems
             lstPermissonTrustee.Items.Add(str)
         Next
     End Sub

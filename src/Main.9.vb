@@ -412,18 +412,5 @@ Partial Public Class Main
 #End Region
 #End Region
 
-    ''' <summary>
-    ''' Makes a value fit inside a double-quoted PowerShell string so it reaches the cmdlet as
-    ''' literal text. Nothing becomes an empty string, which puts an empty identity into the
-    ''' command.
-    ''' </summary>
-    Private Function EscapePowerShellString(ByVal value As Object) As String
-        If value Is Nothing Then Return ""
-        ' Backticks must be doubled first, or the backticks added before $ and the quotes would be
-        ' doubled as well. $ is escaped to stop variable expansion. PowerShell also treats the
-        ' curly quotes U+201C, U+201D and U+201E as double quotes, so each of them is escaped too.
-        ' Example: a$b"c becomes a`$b`"c.
-        Return value.ToString.Replace("`", "``").Replace("$", "`$").Replace("""", "`""").Replace(ChrW(&H201C), "`" & ChrW(&H201C)).Replace(ChrW(&H201D), "`" & ChrW(&H201D)).Replace(ChrW(&H201E), "`" & ChrW(&H201E))
-    End Function
 
 End Class
