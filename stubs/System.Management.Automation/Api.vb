@@ -154,12 +154,8 @@ Namespace System.Management.Automation.Runspaces
 
         ''' <summary>Runs the scripts against the tenant file; the added commands (Out-String) take their output.</summary>
         Public Function Invoke() As Collection(Of PSObject)
-            Dim text As String = String.Join(vbLf, _commands.Scripts)
-            For Each command As String In _commands.Commands
-                text = "(" & vbLf & text & vbLf & ") | " & command
-            Next
             Dim results As New Collection(Of PSObject)
-            For Each item As Object In Engine.RunScript(text)
+            For Each item As Object In Engine.Invoke(_commands.Scripts, _commands.Commands)
                 results.Add(New PSObject(item))
             Next
             Return results
