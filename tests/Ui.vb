@@ -78,6 +78,22 @@ Public Class Ui
     ''' a path for a file dialog ("Cancel" cancels the last two). Returns the messages shown.
     ''' </summary>
     Public Function Click(ByVal name As String, ByVal ParamArray answers As String()) As List(Of String)
+        Return Answering(Sub()
+                             Dim found As Control() = Form.Controls.Find(name, True)
+                             If found.Length = 0 Then
+                                 Dim item As ToolStripItem = Ctl(Of MenuStrip)("MenuStrip1").Items.Cast(Of ToolStripMenuItem) _
+                                     .SelectMany(Function(m) m.DropDownItems.Cast(Of ToolStripItem)).Single(Function(m) m.Name = name)
+                                 item.PerformClick()
+                             Else
+                                 ShowTabsOf(found(0))
+                                 Assert.True(found(0).Enabled, name & " is disabled")
+                                 DirectCast(found(0), Button).PerformClick()
+                             End If
+                         End Sub, answers)
+    End Function
+
+    ''' <summary>Runs an action with the given answers queued for the dialogs it opens.</summary>
+    Public Function Answering(ByVal action As Action, ByVal ParamArray answers As String()) As List(Of String)
         Messages.Clear()
         _answers.Clear()
         For Each a As String In answers
@@ -85,22 +101,30 @@ Public Class Ui
         Next
         _timer.Start()
         Try
-            Dim found As Control() = Form.Controls.Find(name, True)
-            If found.Length = 0 Then
-                Dim item As ToolStripItem = Ctl(Of MenuStrip)("MenuStrip1").Items.Cast(Of ToolStripMenuItem) _
-                    .SelectMany(Function(m) m.DropDownItems.Cast(Of ToolStripItem)).Single(Function(m) m.Name = name)
-                item.PerformClick()
-            Else
-                ShowTabsOf(found(0))
-                Assert.True(found(0).Enabled, name & " is disabled")
-                DirectCast(found(0), Button).PerformClick()
-            End If
+            action()
             Application.DoEvents()
         Finally
             _timer.Stop()
         End Try
         Assert.True(_answers.Count = 0, "Unused answers: " & String.Join(", ", _answers))
         Return New List(Of String)(Messages)
+    End Function
+
+    ''' <summary>Changes the tenant file as another administrator would.</summary>
+    Public Sub EditTenant(ByVal edit As Action(Of XDocument))
+        Dim doc As XDocument = XDocument.Load(Tenant)
+        edit(doc)
+        doc.Save(Tenant)
+    End Sub
+
+    ''' <summary>The tenant's record of the given kind whose element of the given name has the given value.</summary>
+    Public Function Record(ByVal kind As String, ByVal name As String, ByVal value As String) As XElement
+        Return XDocument.Load(Tenant).Root.Elements(kind).SingleOrDefault(Function(r) String.Equals(CStr(r.Element(name)), value, StringComparison.OrdinalIgnoreCase))
+    End Function
+
+    ''' <summary>The open window of the given name, e.g. debug, Help or GridWindow.</summary>
+    Public Shared Function Window(ByVal name As String) As Form
+        Return Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Name = name)
     End Function
 
     Private Shared Sub ShowTabsOf(ByVal c As Control)
