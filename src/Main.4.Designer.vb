@@ -637,7 +637,7 @@ Partial Class Main
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(226, 13)
         Me.Label4.TabIndex = 0
-        Me.Label4.Text = "Password never expires for all users:"
+        Me.Label4.Text = "Password expiration of all users:"
         '
         'btnGlobalPasswordExpireEnable
         '
@@ -645,7 +645,7 @@ Partial Class Main
         Me.btnGlobalPasswordExpireEnable.Name = "btnGlobalPasswordExpireEnable"
         Me.btnGlobalPasswordExpireEnable.Size = New System.Drawing.Size(181, 23)
         Me.btnGlobalPasswordExpireEnable.TabIndex = 1
-        Me.btnGlobalPasswordExpireEnable.Text = "Password never expires On"
+        Me.btnGlobalPasswordExpireEnable.Text = "Enable Password Expiration"
         Me.btnGlobalPasswordExpireEnable.UseVisualStyleBackColor = True
         '
         'btnGlobalPasswordExpireDisable
@@ -654,7 +654,7 @@ Partial Class Main
         Me.btnGlobalPasswordExpireDisable.Name = "btnGlobalPasswordExpireDisable"
         Me.btnGlobalPasswordExpireDisable.Size = New System.Drawing.Size(181, 23)
         Me.btnGlobalPasswordExpireDisable.TabIndex = 2
-        Me.btnGlobalPasswordExpireDisable.Text = "Password never expires Off"
+        Me.btnGlobalPasswordExpireDisable.Text = "Disable Password Expiration"
         Me.btnGlobalPasswordExpireDisable.UseVisualStyleBackColor = True
         '
         'Label5
