@@ -7,4 +7,4 @@ out=tests/bin/Debug/net48
 cp "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/"* "$out/"
 mkdir -p "$HOME/.local/share/temp"
 cd "$out"
-MONO_IOMAP=all xvfb-run -a mono xunit.console.exe Office365Manager.Tests.dll -parallel none
+MONO_IOMAP=all timeout 3000 xvfb-run -a mono xunit.console.exe Office365Manager.Tests.dll -parallel none

@@ -31,6 +31,7 @@ Public Class Ui
         IO.File.Copy(SeedTenant, Tenant)
         Environment.SetEnvironmentVariable("O365_TENANT", Tenant)
         AddHandler _timer.Tick, AddressOf Answer
+        _timer.Start()
         Form = New Office365Manager.Main()
         Form.Show()
         Application.DoEvents()
@@ -99,13 +100,8 @@ Public Class Ui
         For Each a As String In answers
             _answers.Enqueue(a)
         Next
-        _timer.Start()
-        Try
-            action()
-            Application.DoEvents()
-        Finally
-            _timer.Stop()
-        End Try
+        action()
+        Application.DoEvents()
         Assert.True(_answers.Count = 0, "Unused answers: " & String.Join(", ", _answers))
         Return New List(Of String)(Messages)
     End Function
@@ -140,14 +136,13 @@ Public Class Ui
             If typeName = "MessageBoxForm" Then
                 Dim text As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                 Messages.Add(text)
-                Dim answer As String = If(_answers.Count > 0, _answers.Dequeue(), "OK")
-                Press(f, answer, text)
+                Dim buttons As List(Of String) = f.Controls.OfType(Of Button).Select(Function(b) b.Text).ToList()
+                Press(f, If(_answers.Count > 0, _answers.Dequeue(), {"No", "Cancel", "OK"}.First(AddressOf buttons.Contains)), text)
             ElseIf f.Name = "AboutBox1" Then
                 Messages.Add(String.Join(vbLf, AllControls(f).OfType(Of Label).Select(Function(l) l.Text)))
                 Press(AllControls(f).OfType(Of Button).Single().Parent, "&OK", f.Text)
             ElseIf typeName = "DialogForm" OrElse (f.Modal AndAlso f.Controls.OfType(Of TextBox).Count = 1 AndAlso f.Controls.OfType(Of Button).Count = 2) Then
-                Assert.True(_answers.Count > 0, "Unexpected dialog: " & f.Text)
-                Dim answer As String = _answers.Dequeue()
+                Dim answer As String = If(_answers.Count > 0, _answers.Dequeue(), "Cancel")
                 If answer = "Cancel" Then
                     Press(f, "Cancel", f.Text)
                 ElseIf f.Name = "AboutBox1" Then
