@@ -183,9 +183,9 @@ Partial Public Class Main
         ' Import-Csv reads commas by default. A semicolon file, or any file when direct import is
         ' on, is therefore parsed and rewritten as a comma file in the temp folder, and the import
         ' then points at that copy.
+        objCSVNaarExcel.TelCSVBestand(strImportFile1, CSVScheidingsTeken)
+        objCSVNaarExcel.VerwerkCSVNaarPubArray(strImportFile1, CSVScheidingsTeken)
         If CSVScheidingsTeken = ";" Or chkExImDirectImport.Checked = True Then
-            objCSVNaarExcel.TelCSVBestand(strImportFile1, CSVScheidingsTeken)
-            objCSVNaarExcel.VerwerkCSVNaarPubArray(strImportFile1, CSVScheidingsTeken)
             Call TweeDimensionaalArrayToCSV(strPubArrayCSV, "of Users", strWorkingDir & "\export0")
             strImportFile1 = strWorkingDir & "\export0"
             Threading.Thread.Sleep(250)
@@ -467,9 +467,9 @@ Opruimen:
         CSVScheidingsTeken = ","
         CSVScheidingsTeken = objCSVNaarExcel.ControlleerCVSScheidingsTeken(strImportFile1)
         ' Same rewrite as for users; Import-Csv below reads the temp copy.
+        objCSVNaarExcel.TelCSVBestand(strImportFile1, CSVScheidingsTeken)
+        objCSVNaarExcel.VerwerkCSVNaarPubArray(strImportFile1, CSVScheidingsTeken)
         If CSVScheidingsTeken = ";" Or chkExImDirectImport.Checked = True Then
-            objCSVNaarExcel.TelCSVBestand(strImportFile1, CSVScheidingsTeken)
-            objCSVNaarExcel.VerwerkCSVNaarPubArray(strImportFile1, CSVScheidingsTeken)
             Call TweeDimensionaalArrayToCSV(strPubArrayCSV, "of Users", strWorkingDir & "\export0")
             strImportFile1 = strWorkingDir & "\export0"
             Threading.Thread.Sleep(250)

@@ -17,6 +17,10 @@ Public Class Ui
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly _answers As New Queue(Of String)
     Private ReadOnly _timer As New Timer With {.Interval = 50}
+    ''' <summary>The dialog last answered and when: its button press is on its way, so it is not answered twice.</summary>
+    Private _pressed As Form
+    Private _pressedAt As Date
+    Private _failure As String
 
     Public Shared ReadOnly Property IniFile As String
         Get
@@ -97,11 +101,13 @@ Public Class Ui
     Public Function Answering(ByVal action As Action, ByVal ParamArray answers As String()) As List(Of String)
         Messages.Clear()
         _answers.Clear()
+        _failure = Nothing
         For Each a As String In answers
             _answers.Enqueue(a)
         Next
         action()
         Application.DoEvents()
+        Assert.True(_failure Is Nothing, _failure)
         Assert.True(_answers.Count = 0, "Unused answers: " & String.Join(", ", _answers))
         Return New List(Of String)(Messages)
     End Function
@@ -130,46 +136,47 @@ Public Class Ui
         End While
     End Sub
 
+    ''' <summary>Answers the topmost open dialog with the next queued answer, or else with No,
+    ''' Cancel or OK, so that no test waits on a dialog.</summary>
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            Dim typeName As String = f.GetType().Name
-            If typeName = "MessageBoxForm" Then
-                Dim text As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                Messages.Add(text)
-                Dim buttons As List(Of String) = f.Controls.OfType(Of Button).Select(Function(b) b.Text).ToList()
-                Press(f, If(_answers.Count > 0, _answers.Dequeue(), {"No", "Cancel", "OK"}.First(AddressOf buttons.Contains)), text)
-            ElseIf f.Name = "AboutBox1" Then
-                Messages.Add(String.Join(vbLf, AllControls(f).OfType(Of Label).Select(Function(l) l.Text)))
-                Press(AllControls(f).OfType(Of Button).Single().Parent, "&OK", f.Text)
-            ElseIf typeName = "DialogForm" OrElse (f.Modal AndAlso f.Controls.OfType(Of TextBox).Count = 1 AndAlso f.Controls.OfType(Of Button).Count = 2) Then
-                Dim answer As String = If(_answers.Count > 0, _answers.Dequeue(), "Cancel")
-                If answer = "Cancel" Then
-                    Press(f, "Cancel", f.Text)
-                ElseIf f.Name = "AboutBox1" Then
-                Messages.Add(String.Join(vbLf, AllControls(f).OfType(Of Label).Select(Function(l) l.Text)))
-                Press(AllControls(f).OfType(Of Button).Single().Parent, "&OK", f.Text)
-            ElseIf typeName = "DialogForm" Then
-                    f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = answer
-                    Press(f, If(f.Controls.OfType(Of Button).Any(Function(b) b.Text = "Save"), "Save", "Open"), f.Text)
-                Else
-                    f.Controls.OfType(Of TextBox).Single().Text = answer
-                    Press(f, "OK", f.Text)
-                End If
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" OrElse x.GetType().Name = "DialogForm" OrElse x.Name = "AboutBox1" OrElse
+                                                                              (x.Modal AndAlso x.Controls.OfType(Of TextBox).Count = 1 AndAlso x.Controls.OfType(Of Button).Count = 2))
+        If f Is Nothing OrElse (f Is _pressed AndAlso Now < _pressedAt.AddSeconds(1)) Then Exit Sub
+        _pressed = f
+        _pressedAt = Now
+        If f.GetType().Name = "MessageBoxForm" Then
+            Dim text As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+            Messages.Add(text)
+            Dim buttons As List(Of String) = f.Controls.OfType(Of Button).Select(Function(b) b.Text).ToList()
+            Press(f, If(_answers.Count > 0, _answers.Dequeue(), {"No", "Cancel", "OK"}.First(AddressOf buttons.Contains)), text)
+        ElseIf f.Name = "AboutBox1" Then
+            Messages.Add(String.Join(vbLf, AllControls(f).OfType(Of Label).Select(Function(l) l.Text)))
+            Press(AllControls(f).OfType(Of Button).Single().Parent, "&OK", f.Text)
+        Else
+            Dim answer As String = If(_answers.Count > 0, _answers.Dequeue(), "Cancel")
+            If answer = "Cancel" Then
+                Press(f, "Cancel", f.Text)
+            ElseIf f.GetType().Name = "DialogForm" Then
+                f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = answer
+                Press(f, If(f.Controls.OfType(Of Button).Any(Function(b) b.Text = "Save"), "Save", "Open"), f.Text)
+            Else
+                f.Controls.OfType(Of TextBox).Single().Text = answer
+                Press(f, "OK", f.Text)
             End If
-        Next
+        End If
     End Sub
 
     Public Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
-    Private Shared Sub Press(ByVal f As Control, ByVal buttonText As String, ByVal context As String)
+    Private Sub Press(ByVal f As Control, ByVal buttonText As String, ByVal context As String)
         Dim b As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text = buttonText)
         If b Is Nothing Then
-            f.FindForm().Close()
-            Throw New InvalidOperationException("No button '" & buttonText & "' on dialog: " & context)
+            _failure = "No button '" & buttonText & "' on dialog: " & context
+            b = f.Controls.OfType(Of Button).First(Function(x) x.Text = "Cancel" OrElse x.Text = "No" OrElse x.Text = "OK")
         End If
-        b.PerformClick()
+        f.BeginInvoke(New Action(AddressOf b.PerformClick))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
