@@ -106,10 +106,6 @@ Namespace System.Management.Automation
             Return If(r.Text("UserPrincipalName") <> "", r.Text("UserPrincipalName"), r.Text("Name"))
         End Function
 
-        Private Shared Function NewId() As String
-            Return Guid.NewGuid().ToString()
-        End Function
-
         Private Shared Sub CheckFree(ByVal c As CmdCall, ByVal ParamArray identities As String())
             For Each identity As String In identities.Where(Function(i) Not String.IsNullOrEmpty(i))
                 If c.Tenant.Recipients().Any(Function(r) Tenant.Matches(r, identity)) Then Throw New CmdletError("The name or address """ & identity & """ is already being used. Please try another one.")
@@ -243,44 +239,30 @@ Namespace System.Management.Automation
             Return If(text.Contains(":"), text, "smtp:" & text)
         End Function
 
+        ''' <summary>A new recipient of the given type, once its names and address are free and its
+        ''' domain is accepted.</summary>
+        Private Shared Function NewRecipient(ByVal c As CmdCall, ByVal type As String, ByVal name As String, ByVal aliasName As String, ByVal address As String) As PSObj
+            If address = "" Then address = aliasName & "@" & c.Tenant.OfKind("AcceptedDomain").First(Function(d) d.Flag("Default")).Text("Name")
+            If type <> "MailContact" Then CheckDomain(c, address)
+            CheckFree(c, name, aliasName, address)
+            Dim r As PSObj = PSObj.Make("Recipient", "ObjectId", Guid.NewGuid().ToString(), "RecipientTypeDetails", type, "Name", name, "Alias", aliasName, "DisplayName", If(c.Text("DisplayName") = "", name, c.Text("DisplayName")),
+                                        "EmailAddresses", New List(Of Object) From {"SMTP:" & address})
+            c.Tenant.Add(r)
+            Return r
+        End Function
+
         Private Shared Function NewMailbox(ByVal c As CmdCall) As IEnumerable(Of Object)
             Dim name As String = ToText(c.Required("Name"))
-            Dim aliasName As String = If(c.Text("Alias") = "", name.Replace(" ", ""), c.Text("Alias"))
-            Dim domain As String = c.Tenant.OfKind("AcceptedDomain").First(Function(d) d.Flag("Default")).Text("Name")
-            Dim address As String = If(c.Text("PrimarySmtpAddress") = "", aliasName & "@" & domain, c.Text("PrimarySmtpAddress"))
-            CheckDomain(c, address)
-            CheckFree(c, name, aliasName, address)
-            Dim mailbox As New PSObj("Recipient")
-            mailbox("ObjectId") = NewId()
-            mailbox("RecipientTypeDetails") = If(c.Flag("Shared"), "SharedMailbox", "UserMailbox")
-            mailbox("Name") = name
-            mailbox("Alias") = aliasName
-            mailbox("DisplayName") = name
-            mailbox("EmailAddresses") = New List(Of Object) From {"SMTP:" & address}
-            mailbox("ProhibitSendQuota") = 49.5 * 1024 ^ 3
-            mailbox("ProhibitSendReceiveQuota") = 50L * 1024 ^ 3
-            mailbox("IssueWarningQuota") = 49L * 1024 ^ 3
+            Dim mailbox As PSObj = NewRecipient(c, If(c.Flag("Shared"), "SharedMailbox", "UserMailbox"), name, If(c.Text("Alias") = "", name.Replace(" ", ""), c.Text("Alias")), c.Text("PrimarySmtpAddress"))
+            mailbox("ProhibitSendQuota") = CLng(49.5 * 1024 ^ 3)
+            mailbox("ProhibitSendReceiveQuota") = CLng(50 * 1024 ^ 3)
+            mailbox("IssueWarningQuota") = CLng(49 * 1024 ^ 3)
             mailbox("TotalItemSize") = 0L
             mailbox("ItemCount") = 0L
-            For Each q As String In {"ProhibitSendQuota", "ProhibitSendReceiveQuota", "IssueWarningQuota"}
-                mailbox(q) = CLng(mailbox(q))
-            Next
-            c.Tenant.Add(mailbox)
             For Each folder As String() In {({"/Inbox", "Inbox"}), ({"/Calendar", "Calendar"}), ({"/Contacts", "Contacts"}), ({"/Sent Items", "SentItems"})}
-                Dim record As New PSObj("Folder")
-                record("Mailbox") = mailbox("ObjectId")
-                record("FolderPath") = folder(0)
-                record("FolderType") = folder(1)
-                record("ItemsInFolder") = 0L
-                c.Tenant.Add(record)
-                For Each trustee As String() In {({"Default", If(folder(1) = "Calendar", "AvailabilityOnly", "None")}), ({"Anonymous", "None"})}
-                    Dim entry As New PSObj("FolderPermission")
-                    entry("Mailbox") = mailbox("ObjectId")
-                    entry("FolderPath") = folder(0)
-                    entry("Trustee") = trustee(0)
-                    entry("AccessRights") = trustee(1)
-                    c.Tenant.Add(entry)
-                Next
+                c.Tenant.Add(PSObj.Make("Folder", "Mailbox", mailbox("ObjectId"), "FolderPath", folder(0), "FolderType", folder(1), "ItemsInFolder", 0L))
+                c.Tenant.Add(PSObj.Make("FolderPermission", "Mailbox", mailbox("ObjectId"), "FolderPath", folder(0), "Trustee", "Default", "AccessRights", If(folder(1) = "Calendar", "AvailabilityOnly", "None")))
+                c.Tenant.Add(PSObj.Make("FolderPermission", "Mailbox", mailbox("ObjectId"), "FolderPath", folder(0), "Trustee", "Anonymous", "AccessRights", "None"))
             Next
             Return {View(c, mailbox, MailboxProperties)}
         End Function
@@ -383,21 +365,9 @@ Namespace System.Management.Automation
 
         Private Shared Function NewDistributionGroup(ByVal c As CmdCall) As IEnumerable(Of Object)
             Dim name As String = ToText(c.Required("Name"))
-            Dim aliasName As String = name.Replace(" ", "")
-            Dim domain As String = c.Tenant.OfKind("AcceptedDomain").First(Function(d) d.Flag("Default")).Text("Name")
-            Dim address As String = If(c.Text("PrimarySmtpAddress") = "", aliasName & "@" & domain, c.Text("PrimarySmtpAddress"))
-            CheckDomain(c, address)
-            CheckFree(c, name, address)
-            Dim group As New PSObj("Recipient")
-            group("ObjectId") = NewId()
-            group("RecipientTypeDetails") = If(c.Text("Type").Equals("Security", StringComparison.OrdinalIgnoreCase), "MailUniversalSecurityGroup", "MailUniversalDistributionGroup")
-            group("Name") = name
-            group("Alias") = aliasName
-            group("DisplayName") = name
-            group("EmailAddresses") = New List(Of Object) From {"SMTP:" & address}
+            Dim group As PSObj = NewRecipient(c, If(c.Text("Type").Equals("Security", StringComparison.OrdinalIgnoreCase), "MailUniversalSecurityGroup", "MailUniversalDistributionGroup"), name, name.Replace(" ", ""), c.Text("PrimarySmtpAddress"))
             group("Members") = New List(Of Object)
             group("HiddenFromAddressListsEnabled") = False
-            c.Tenant.Add(group)
             Return {View(c, group, "Identity", "Name", "DisplayName", "PrimarySmtpAddress", "RecipientTypeDetails", "HiddenFromAddressListsEnabled")}
         End Function
 
@@ -507,16 +477,8 @@ Namespace System.Management.Automation
         Private Shared Function NewMailContact(ByVal c As CmdCall) As IEnumerable(Of Object)
             Dim name As String = ToText(c.Required("Name"))
             Dim external As String = ToText(c.Required("ExternalEmailAddress"))
-            CheckFree(c, name, external)
-            Dim contact As New PSObj("Recipient")
-            contact("ObjectId") = NewId()
-            contact("RecipientTypeDetails") = "MailContact"
-            contact("Name") = name
-            contact("Alias") = name.Replace(" ", "")
-            contact("DisplayName") = If(c.Text("DisplayName") = "", name, c.Text("DisplayName"))
-            contact("ExternalEmailAddress") = "SMTP:" & external.Substring(external.IndexOf(":"c) + 1)
-            contact("EmailAddresses") = New List(Of Object) From {contact("ExternalEmailAddress")}
-            c.Tenant.Add(contact)
+            Dim contact As PSObj = NewRecipient(c, "MailContact", name, name.Replace(" ", ""), external.Substring(external.IndexOf(":"c) + 1))
+            contact("ExternalEmailAddress") = contact.List("EmailAddresses")(0)
             Return {View(c, contact, "Identity", "Name", "Alias", "DisplayName", "ExternalEmailAddress", "PrimarySmtpAddress", "EmailAddresses")}
         End Function
     End Class
