@@ -101,22 +101,21 @@ Namespace System.Management.Automation
     Partial Friend Class Cmdlets
         Private Shared ReadOnly Table As New Dictionary(Of String, CmdletInfo)(StringComparer.OrdinalIgnoreCase)
         Private Shared ReadOnly Aliases As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
-            {"echo", "Write-Output"}, {"write", "Write-Output"}, {"ft", "Format-Table"}, {"fl", "Format-List"}, {"select", "Select-Object"},
-            {"where", "Where-Object"}, {"?", "Where-Object"}, {"foreach", "ForEach-Object"}, {"%", "ForEach-Object"}, {"sleep", "Start-Sleep"}}
+            {"echo", "Write-Output"}, {"ft", "Format-Table"}, {"fl", "Format-List"}, {"select", "Select-Object"}, {"where", "Where-Object"}, {"foreach", "ForEach-Object"}}
 
         Shared Sub New()
             Add("Write-Output", "InputObject", "InputObject", Function(c) Items(c.Value("InputObject")).Concat(c.Input))
             Add("Out-String", "", "", Function(c) {Format.OutString(c.Input)})
             Add("Out-Null", "", "", Function(c) New Object() {})
-            Add("Format-Table", "Property !AutoSize", "Property", Function(c) FormatAs(c, False))
+            Add("Format-Table", "Property", "Property", Function(c) FormatAs(c, False))
             Add("Format-List", "Property", "Property", Function(c) FormatAs(c, True))
             Add("Select-Object", "Property ExpandProperty", "Property", AddressOf SelectObject)
             Add("Where-Object", "FilterScript", "FilterScript", Function(c) c.Input.Where(Function(item) ToBool(Unwrap(c.Host.InvokeBlock(Block(c, "FilterScript"), item)))).ToList())
             Add("ForEach-Object", "Process", "Process", Function(c) c.Input.SelectMany(Function(item) c.Host.InvokeBlock(Block(c, "Process"), item)).ToList())
             Add("Export-Csv", "Path !NoTypeInformation", "Path", AddressOf ExportCsv)
             Add("Import-Csv", "Path", "Path", AddressOf ImportCsv)
-            Add("Start-Sleep", "Seconds Milliseconds", "Seconds", AddressOf StartSleep)
-            Add("Get-Item", "Path LiteralPath", "Path", AddressOf GetItem)
+            Add("Start-Sleep", "Seconds", "Seconds", AddressOf StartSleep)
+            Add("Get-Item", "LiteralPath", "", AddressOf GetItem)
             Add("Remove-Item", "Path", "Path", AddressOf RemoveItem)
             Add("New-Object", "TypeName ArgumentList ComObject", "TypeName ArgumentList", AddressOf NewObject)
             Add("ConvertTo-SecureString", "String !AsPlainText !Force", "String", AddressOf ConvertToSecureString)
@@ -235,12 +234,12 @@ Namespace System.Management.Automation
         End Function
 
         Private Shared Function StartSleep(ByVal c As CmdCall) As IEnumerable(Of Object)
-            Threading.Thread.Sleep(CInt(CDbl(If(c.Value("Seconds"), 0)) * 1000 + CDbl(If(c.Value("Milliseconds"), 0))))
+            Threading.Thread.Sleep(CInt(CDbl(c.Required("Seconds")) * 1000))
             Return New Object() {}
         End Function
 
         Private Shared Function GetItem(ByVal c As CmdCall) As IEnumerable(Of Object)
-            Dim path As String = ToText(If(c.Value("LiteralPath"), c.Required("Path")))
+            Dim path As String = ToText(c.Required("LiteralPath"))
             If Not IO.File.Exists(path) Then Throw New CmdletError("Cannot find path '" & path & "' because it does not exist.")
             Dim file As New IO.FileInfo(path)
             Dim item As New PSObj("FileInfo")

@@ -205,11 +205,10 @@ Namespace System.Management.Automation
                     Dim target As Object = Eval(node.Kids(0))
                     If target Is Nothing Then Throw New RuntimeException("You cannot call a method on a null-valued expression.")
                     Return CallMethod(target, target.GetType(), node.Text, node.Kids.Skip(1).Select(AddressOf Eval).ToArray())
-                Case "static", "staticmember"
+                Case "static"
                     Dim type As Type = ResolveType(node.Kids(0).Text)
                     Dim args As Object() = node.Kids.Skip(1).Select(AddressOf Eval).ToArray()
                     If node.Text.Equals("ReleaseComObject", StringComparison.OrdinalIgnoreCase) AndAlso args.Length = 1 AndAlso Not Runtime.InteropServices.Marshal.IsComObject(If(args(0), New Object())) Then Return 0
-                    If node.Kind = "staticmember" Then Return type.GetProperty(node.Text, BindingFlags.Public Or BindingFlags.Static Or BindingFlags.IgnoreCase).GetValue(Nothing)
                     Return CallMethod(Nothing, type, node.Text, args)
                 Case "bin"
                     Dim left As Object = Eval(node.Kids(0))
@@ -218,8 +217,6 @@ Namespace System.Management.Automation
                     Return Binary(node.Text.ToLowerInvariant(), left, Eval(node.Kids(1)))
                 Case "not"
                     Return Not ToBool(Eval(node.Kids(0)))
-                Case "neg"
-                    Return Binary("-", 0, Eval(node.Kids(0)))
                 Case "array"
                     Return node.Kids.Select(AddressOf Eval).ToList()
                 Case "paren"
@@ -240,14 +237,6 @@ Namespace System.Management.Automation
                     Dim value As Object = Eval(node.Kids(0))
                     If node.Text.Equals("array", StringComparison.OrdinalIgnoreCase) Then Return New List(Of Object)(Engine.Items(value))
                     Return Convert.ChangeType(value, ResolveType(node.Text), Globalization.CultureInfo.InvariantCulture)
-                Case "index"
-                    Dim target As Object = Eval(node.Kids(0))
-                    Dim index As Object = Eval(node.Kids(1))
-                    If TypeOf target Is IDictionary Then Return DirectCast(target, IDictionary)(index)
-                    Dim list As List(Of Object) = Engine.Items(target)
-                    Dim i As Integer = CInt(index)
-                    If i < 0 Then i += list.Count
-                    Return If(i >= 0 AndAlso i < list.Count, list(i), Nothing)
                 Case "type"
                     Return ResolveType(node.Text)
             End Select
@@ -261,17 +250,13 @@ Namespace System.Management.Automation
                     If left Is Nothing Then Return right
                     If TypeOf left Is String Then Return CStr(left) & ToText(right)
                     Return Number(CDec(left) + CDec(right))
-                Case "-"
-                    Return Number(CDec(left) - CDec(right))
-                Case "-eq", "-ne", "-like", "-notlike", "-match", "-notmatch", "-lt", "-le", "-gt", "-ge"
+                Case "-eq", "-ne", "-like", "-notlike", "-lt", "-le", "-gt", "-ge"
                     If TypeOf left Is List(Of Object) Then Return DirectCast(left, List(Of Object)).Where(Function(item) CBool(Binary(op, item, right))).ToList()
                     Select Case op
                         Case "-eq" : Return AreEqual(left, right)
                         Case "-ne" : Return Not AreEqual(left, right)
                         Case "-like" : Return IsLike(ToText(left), ToText(right))
                         Case "-notlike" : Return Not IsLike(ToText(left), ToText(right))
-                        Case "-match" : Return Global.System.Text.RegularExpressions.Regex.IsMatch(ToText(left), ToText(right), Global.System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-                        Case "-notmatch" : Return Not Global.System.Text.RegularExpressions.Regex.IsMatch(ToText(left), ToText(right), Global.System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                     End Select
                     Dim order As Integer
                     If IsNumeric(left) AndAlso Not TypeOf left Is String AndAlso IsNumeric(right) Then

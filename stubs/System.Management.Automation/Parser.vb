@@ -27,7 +27,7 @@ Namespace System.Management.Automation
         Private Const Dashes As String = "-–—"
         Private Const SingleQuotes As String = "'‘’‚‛"
         Private Const DoubleQuotes As String = """“”„"
-        Private Shared ReadOnly Operators As String() = {"-eq", "-ne", "-like", "-notlike", "-lt", "-le", "-gt", "-ge", "-match", "-notmatch", "-and", "-or"}
+        Private Shared ReadOnly Operators As String() = {"-eq", "-ne", "-like", "-notlike", "-lt", "-le", "-gt", "-ge", "-and", "-or"}
         Private ReadOnly _s As String
         Private _p As Integer
 
@@ -169,7 +169,7 @@ Namespace System.Management.Automation
         Private Function ParsePipeline() As Node
             SkipSpace()
             Dim pipe As New Node("pipe", Line)
-            If Char.IsLetter(Cur) OrElse Cur = "%"c OrElse Cur = "?"c Then
+            If Char.IsLetter(Cur) Then
                 pipe.Add(ParseCommand())
             Else
                 Dim first As Node = ParseExpression()
@@ -190,7 +190,7 @@ Namespace System.Management.Automation
                 If Cur <> "|"c Then Exit Do
                 _p += 1
                 SkipSpaceAndLines()
-                If Not (Char.IsLetter(Cur) OrElse Cur = "%"c OrElse Cur = "?"c) Then Fail("Expressions are only allowed as the first element of a pipeline.")
+                If Not Char.IsLetter(Cur) Then Fail("Expressions are only allowed as the first element of a pipeline.")
                 pipe.Add(ParseCommand())
             Loop
             Return pipe
@@ -277,7 +277,7 @@ Namespace System.Management.Automation
                 Dim op As String = Operators.FirstOrDefault(Function(o) Dashes.IndexOf(Cur) >= 0 AndAlso AtWordAfterDash(o.Substring(1)))
                 If op IsNot Nothing Then
                     _p += op.Length
-                ElseIf (Cur = "+"c AndAlso Ahead(1) <> "="c AndAlso Ahead(1) <> "+"c) OrElse (Cur = "-"c AndAlso Not Char.IsLetter(Ahead(1))) Then
+                ElseIf Cur = "+"c AndAlso Ahead(1) <> "="c AndAlso Ahead(1) <> "+"c Then
                     op = Cur
                     _p += 1
                 Else
@@ -298,15 +298,9 @@ Namespace System.Management.Automation
         Private Function ParseUnary() As Node
             SkipSpace()
             Dim line As Integer = Me.Line
-            If Cur = "!"c Then
-                _p += 1
-                Return New Node("not", line).Add(ParseUnary())
-            ElseIf Dashes.IndexOf(Cur) >= 0 AndAlso AtWordAfterDash("not") Then
+            If Dashes.IndexOf(Cur) >= 0 AndAlso AtWordAfterDash("not") Then
                 _p += 4
                 Return New Node("not", line).Add(ParseUnary())
-            ElseIf Cur = "-"c AndAlso Char.IsDigit(Ahead(1)) Then
-                _p += 1
-                Return New Node("neg", line).Add(ParseUnary())
             End If
             Dim first As Node = ParsePostfix(ParsePrimary())
             If first.Kind = "type" AndAlso Not (Cur = ":"c AndAlso Ahead(1) = ":"c) Then
@@ -348,13 +342,9 @@ Namespace System.Management.Automation
                         Expect(")"c)
                         target = invoke
                     Else
-                        target = New Node(If(isStatic, "staticmember", "member"), target.Line, name).Add(target)
+                        If isStatic Then Fail("Missing '(' after method name.")
+                        target = New Node("member", target.Line, name).Add(target)
                     End If
-                ElseIf Cur = "["c Then
-                    _p += 1
-                    Dim index As Node = ParseExpression()
-                    Expect("]"c)
-                    target = New Node("index", target.Line).Add(target, index)
                 Else
                     Return target
                 End If
@@ -365,12 +355,7 @@ Namespace System.Management.Automation
             SkipSpace()
             Dim line As Integer = Me.Line
             Dim c As Char = Cur
-            If c = "$"c AndAlso Ahead(1) = "("c Then
-                _p += 2
-                Dim block As Node = ParseBlock(")"c)
-                Expect(")"c)
-                Return New Node("sub", line).Add(block)
-            ElseIf c = "$"c Then
+            If c = "$"c Then
                 _p += 1
                 Dim start As Integer = _p
                 While Char.IsLetterOrDigit(Cur) OrElse Cur = "_"c OrElse (Cur = ":"c AndAlso Char.IsLetter(Ahead(1)))
@@ -452,8 +437,7 @@ Namespace System.Management.Automation
             Return Nothing
         End Function
 
-        ''' <summary>A "double-quoted" string: backtick escapes, doubled quotes, and $variables
-        ''' and $( ) expanded.</summary>
+        ''' <summary>A "double-quoted" string: backtick escapes, doubled quotes, and $variables expanded.</summary>
         Private Function ParseExpandable() As Node
             Dim node As New Node("expand", Line)
             Dim text As New Global.System.Text.StringBuilder()
@@ -470,7 +454,7 @@ Namespace System.Management.Automation
                     If DoubleQuotes.IndexOf(Ahead(1)) < 0 Then Exit Do
                     text.Append(c)
                     _p += 2
-                ElseIf c = "$"c AndAlso (Char.IsLetter(Ahead(1)) OrElse Ahead(1) = "_"c OrElse Ahead(1) = "("c) Then
+                ElseIf c = "$"c AndAlso (Char.IsLetter(Ahead(1)) OrElse Ahead(1) = "_"c) Then
                     node.Add(New Node("const", Line, value:=text.ToString()))
                     text.Clear()
                     node.Add(ParsePrimary())
