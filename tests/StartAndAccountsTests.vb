@@ -135,6 +135,7 @@ Public Class StartAndAccountsTests
             Dim about As String = ui.Click("AboutToolStripMenuItem").Single()
             Assert.Contains("Office365Manager", about)
             Assert.Contains("Version 1.0.0.0", about)
+            Assert.Contains("Copyright © Office365Manager", about)
             Assert.Contains("+31 (0)10 5550100", about)
             ui.Click("QuitToolStripMenuItem")
             Assert.False(ui.Form.Visible)

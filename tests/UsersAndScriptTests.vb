@@ -60,6 +60,8 @@ Public Class UsersAndScriptTests
             Assert.Contains("kees.bakker@contoso.com".PadRight(60) & "False", ui.Text("txtScriptOutput"))
             RunTyped(ui, """a"",""b"" | ForEach { $_ }")
             Assert.Equal("a" & vbCrLf & "b" & vbCrLf & Environment.NewLine, ui.Text("txtScriptOutput"))
+            ui.Click("btnClearRunScript")
+            Assert.Equal("", ui.Text("txtScript"))
             RunTyped(ui, "Get-Mailbox info")
             Assert.Contains(vbCrLf & "PrimarySmtpAddress            : info@contoso.com" & vbCrLf, ui.Text("txtScriptOutput"))
             Assert.Contains(vbCrLf & "EmailAddresses                : {SMTP:info@contoso.com, smtp:info@contoso.onmicrosoft.com}" & vbCrLf, ui.Text("txtScriptOutput"))

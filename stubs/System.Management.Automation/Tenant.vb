@@ -163,7 +163,7 @@ Namespace System.Management.Automation
 
         ''' <summary>The one live recipient of the given types that the identity names, or an error.</summary>
         Friend Function Find(ByVal identity As Object, ByVal ParamArray types As String()) As PSObj
-            Dim text As String = If(TypeOf identity Is PSObj, DirectCast(identity, PSObj).Text("ObjectId"), If(identity, "").ToString())
+            Dim text As String = If(identity, "").ToString()
             Dim found As List(Of PSObj) = Recipients(types).Where(Function(r) Matches(r, text)).ToList()
             If found.Count = 1 Then Return found(0)
             If found.Count > 1 Then Throw New CmdletError("The operation couldn't be performed because '" & text & "' matches multiple entries.")
