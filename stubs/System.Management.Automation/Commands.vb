@@ -174,7 +174,7 @@ Namespace System.Management.Automation
             Return result
         End Function
 
-        Friend Shared Function CsvField(ByVal value As Object) As String
+        Private Shared Function CsvField(ByVal value As Object) As String
             Return """" & ToText(value).Replace("""", """""") & """"
         End Function
 

@@ -237,8 +237,6 @@ Namespace System.Management.Automation
                     Dim value As Object = Eval(node.Kids(0))
                     If node.Text.Equals("array", StringComparison.OrdinalIgnoreCase) Then Return New List(Of Object)(Engine.Items(value))
                     Return Convert.ChangeType(value, ResolveType(node.Text), Globalization.CultureInfo.InvariantCulture)
-                Case "type"
-                    Return ResolveType(node.Text)
             End Select
             Throw New RuntimeException("Unexpected token in expression or statement.")
         End Function
