@@ -22,15 +22,16 @@ Public Class Ui
     Private _pressedAt As Date
     Private _failure As String
 
+    ''' <summary>The ini file of saved admin accounts that the program keeps beside itself.</summary>
     Public Shared ReadOnly Property IniFile As String
         Get
-            Return IO.Path.Combine(Application.StartupPath, "GARRILIA Office365 GUI Manager.ini")
+            Return IO.Directory.GetFiles(Application.StartupPath, "*.ini").SingleOrDefault()
         End Get
     End Property
 
     ''' <summary>Starts Main against a fresh copy of the seed tenant, optionally logged in.</summary>
     Public Sub New(Optional ByVal login As Boolean = True, Optional ByVal keepIni As Boolean = False)
-        If Not keepIni AndAlso IO.File.Exists(IniFile) Then IO.File.Delete(IniFile)
+        If Not keepIni AndAlso IniFile IsNot Nothing Then IO.File.Delete(IniFile)
         Tenant = IO.Path.Combine(IO.Path.GetTempPath(), "o365-" & Guid.NewGuid().ToString("N") & ".xml")
         IO.File.Copy(SeedTenant, Tenant)
         Environment.SetEnvironmentVariable("O365_TENANT", Tenant)
