@@ -13,6 +13,8 @@ Namespace System.Management.Automation
         Private Shared ReadOnly MsolProperties As String() = {"UserPrincipalName", "ObjectId", "isLicensed", "FirstName", "LastName", "DisplayName", "Title", "Department", "Office", "PhoneNumber", "MobilePhone", "Fax", "StreetAddress", "PostalCode", "City", "State", "Country", "UsageLocation", "PasswordNeverExpires", "StrongPasswordRequired"}
         Private Shared ReadOnly ContactFields As String() = {"FirstName", "LastName", "DisplayName", "Title", "Department", "Office", "Phone", "MobilePhone", "Fax", "StreetAddress", "City", "StateOrProvince", "PostalCode", "CountryOrRegion", "Company", "Manager"}
         Private Shared ReadOnly MailboxProperties As String() = {"Identity", "Name", "Alias", "DisplayName", "UserPrincipalName", "PrimarySmtpAddress", "EmailAddresses", "RecipientTypeDetails", "ForwardingSmtpAddress", "DeliverToMailboxAndForward", "GrantSendOnBehalfTo", "ProhibitSendQuota", "ProhibitSendReceiveQuota", "IssueWarningQuota", "HiddenFromAddressListsEnabled"}
+        Private Shared ReadOnly GroupProperties As String() = {"Identity", "Name", "DisplayName", "PrimarySmtpAddress", "RecipientTypeDetails", "HiddenFromAddressListsEnabled"}
+        Private Shared ReadOnly MailContactProperties As String() = {"Identity", "Name", "Alias", "DisplayName", "ExternalEmailAddress", "PrimarySmtpAddress", "EmailAddresses"}
         ''' <summary>Exchange's names for what MSOnline stores under another name.</summary>
         Private Shared ReadOnly ExchangeNames As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
             {"Phone", "PhoneNumber"}, {"StateOrProvince", "State"}, {"CountryOrRegion", "Country"}, {"SKUAssigned", "isLicensed"}}
@@ -55,7 +57,7 @@ Namespace System.Management.Automation
             Add("Set-User", "Identity " & String.Join(" ", ContactFields), "Identity", Function(c) SetFields(c, Users), X)
             Add("Get-Contact", "Identity", "Identity", Function(c) Found(c, "MailContact").Select(Function(r) View(c, r, {"Identity", "Name"}.Concat(ContactFields).ToArray())).ToList(), X)
             Add("Set-Contact", "Identity " & String.Join(" ", ContactFields), "Identity", Function(c) SetFields(c, "MailContact"), X)
-            Add("Get-MailContact", "Identity", "Identity", Function(c) Found(c, "MailContact").Select(Function(r) View(c, r, "Identity", "Name", "Alias", "DisplayName", "ExternalEmailAddress", "PrimarySmtpAddress", "EmailAddresses")).ToList(), X)
+            Add("Get-MailContact", "Identity", "Identity", Function(c) Found(c, "MailContact").Select(Function(r) View(c, r, MailContactProperties)).ToList(), X)
             Add("New-MailContact", "Name DisplayName ExternalEmailAddress", "Name", AddressOf NewMailContact, X)
         End Sub
 
@@ -89,8 +91,10 @@ Namespace System.Management.Automation
             Return Math.Round(amount, 3).ToString("0.###", Globalization.CultureInfo.InvariantCulture) & " " & units(unit) & " (" & bytes.ToString("N0", Globalization.CultureInfo.InvariantCulture) & " bytes)"
         End Function
 
-        ''' <summary>The Identity's recipient of the given types, else all of them.</summary>
+        ''' <summary>The Identity's recipient of the given types, else all of them; -RecipientTypeDetails
+        ''' narrows the types.</summary>
         Private Shared Function Found(ByVal c As CmdCall, ByVal ParamArray types As String()) As IEnumerable(Of PSObj)
+            If c.Has("RecipientTypeDetails") Then types = types.Where(Function(t) t.Equals(c.Text("RecipientTypeDetails"), StringComparison.OrdinalIgnoreCase)).ToArray()
             If c.Has("Identity") Then Return {c.Tenant.Find(c.Required("Identity"), types)}
             Return c.Tenant.Recipients(types)
         End Function
@@ -189,8 +193,7 @@ Namespace System.Management.Automation
         ' ---------------------------------------------------------------- Mailboxes
 
         Private Shared Function GetMailbox(ByVal c As CmdCall) As IEnumerable(Of Object)
-            Dim types As String() = If(c.Has("RecipientTypeDetails"), {c.Text("RecipientTypeDetails")}, Mailboxes)
-            Return Found(c, types.Intersect(Mailboxes, StringComparer.OrdinalIgnoreCase).ToArray()).Select(Function(r) View(c, r, MailboxProperties)).ToList()
+            Return Found(c, Mailboxes).Select(Function(r) View(c, r, MailboxProperties)).ToList()
         End Function
 
         Private Shared Function SetMailbox(ByVal c As CmdCall) As IEnumerable(Of Object)
@@ -359,8 +362,7 @@ Namespace System.Management.Automation
         ' ---------------------------------------------------------------- Groups
 
         Private Shared Function GetDistributionGroup(ByVal c As CmdCall) As IEnumerable(Of Object)
-            Dim types As String() = If(c.Has("RecipientTypeDetails"), {c.Text("RecipientTypeDetails")}, Groups)
-            Return Found(c, types.Intersect(Groups, StringComparer.OrdinalIgnoreCase).ToArray()).Select(Function(r) View(c, r, "Identity", "Name", "DisplayName", "PrimarySmtpAddress", "RecipientTypeDetails", "HiddenFromAddressListsEnabled")).ToList()
+            Return Found(c, Groups).Select(Function(r) View(c, r, GroupProperties)).ToList()
         End Function
 
         Private Shared Function NewDistributionGroup(ByVal c As CmdCall) As IEnumerable(Of Object)
@@ -368,7 +370,7 @@ Namespace System.Management.Automation
             Dim group As PSObj = NewRecipient(c, If(c.Text("Type").Equals("Security", StringComparison.OrdinalIgnoreCase), "MailUniversalSecurityGroup", "MailUniversalDistributionGroup"), name, name.Replace(" ", ""), c.Text("PrimarySmtpAddress"))
             group("Members") = New List(Of Object)
             group("HiddenFromAddressListsEnabled") = False
-            Return {View(c, group, "Identity", "Name", "DisplayName", "PrimarySmtpAddress", "RecipientTypeDetails", "HiddenFromAddressListsEnabled")}
+            Return {View(c, group, GroupProperties)}
         End Function
 
         Private Shared Function SetDistributionGroup(ByVal c As CmdCall) As IEnumerable(Of Object)
@@ -479,7 +481,7 @@ Namespace System.Management.Automation
             Dim external As String = ToText(c.Required("ExternalEmailAddress"))
             Dim contact As PSObj = NewRecipient(c, "MailContact", name, name.Replace(" ", ""), external.Substring(external.IndexOf(":"c) + 1))
             contact("ExternalEmailAddress") = contact.List("EmailAddresses")(0)
-            Return {View(c, contact, "Identity", "Name", "Alias", "DisplayName", "ExternalEmailAddress", "PrimarySmtpAddress", "EmailAddresses")}
+            Return {View(c, contact, MailContactProperties)}
         End Function
     End Class
 
