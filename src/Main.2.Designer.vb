@@ -410,7 +410,7 @@ Partial Class Main
         Me.Testbutton.TabIndex = 144
         Me.Testbutton.Text = "TestButton"
         Me.Testbutton.UseVisualStyleBackColor = True
-        Me.Testbutton.Visible = True
+        Me.Testbutton.Visible = False
         '
         'btnExImOpenCVSInExcel
         '

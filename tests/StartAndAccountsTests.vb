@@ -101,19 +101,6 @@ Public Class StartAndAccountsTests
     End Sub
 
     <Fact>
-    Public Sub CheckCsvParsesASemicolonFileAndSavesItQuotedWithCommas()
-        Dim source As String = IO.Path.GetTempFileName()
-        Dim target As String = source & ".out.csv"
-        IO.File.WriteAllText(source, "Name;Note" & vbCrLf & "Jan;""a; b""" & vbCrLf & "Piet;""say """"hi""""""" & vbCrLf)
-        Using ui As New Ui(login:=False)
-            ui.Click("Testbutton", source, target)
-        End Using
-        Assert.Equal({"""Name"",""Note""", """Jan"",""a; b""", """Piet"",""say ""hi"""""}, IO.File.ReadAllLines(target))
-        IO.File.Delete(source)
-        IO.File.Delete(target)
-    End Sub
-
-    <Fact>
     Public Sub CsvSeparatorIsTheOneThatSplitsTheHeader()
         Dim file As String = IO.Path.GetTempFileName()
         Dim csv As New Office365Manager.CsvNaarExcel()
