@@ -71,7 +71,7 @@ Public Class CsvNaarExcel
     End Sub
 
     Private Function VulArray() As String(,)
-        Dim strArray(_regels.Count, Math.Max(_maxVelden, 1) - 1) As String
+        Dim strArray(Math.Max(_regels.Count, 1), Math.Max(_maxVelden, 1) - 1) As String
         strArray(0, 0) = CStr(_regels.Count)
         If _maxVelden > 1 Then strArray(0, 1) = CStr(_maxVelden)
         For r As Integer = 0 To _regels.Count - 1

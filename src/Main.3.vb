@@ -140,7 +140,9 @@ Partial Public Class Main
           ' Every field is wrapped in quotes: a row a, b, c is written as "a","b","c".
           If i <> 0 Then                                      ' eerste regel geeft aantallen, dus niet opslaan
             For j As Integer = DataArray.GetLowerBound(1) To DataArray.GetUpperBound(1)
-              If j = DataArray.GetLowerBound(1) Then
+              If j = DataArray.GetLowerBound(1) AndAlso j = DataArray.GetUpperBound(1) Then
+                line = """" & DataArray(i, j) & """"
+              ElseIf j = DataArray.GetLowerBound(1) Then
                 line = line & """" & DataArray(i, j) & ""","""
               ElseIf j = DataArray.GetUpperBound(1) Then
                 line = line & DataArray(i, j) & """"

@@ -53,6 +53,9 @@ Public Class ReportsAndCsvTests
             ui.Check("chkExImTitle")
             Assert.Equal("Selected 'Title' field is not found in the CSV file, Import cancelled", ui.Click("btnExImUpdateUsers", import, "OK").Last())
             ui.Check("chkExImTitle", False)
+            Dim empty As String = IO.Path.GetTempFileName()
+            Assert.Equal("Selected 'DisplayName' field is not found in the CSV file, Import cancelled", ui.Click("btnExImUpdateUsers", empty, "OK").Last())
+            IO.File.Delete(empty)
             ui.Click("btnExImUpdateUsers", import, "OK")
             ui.Click("btnExImExportUsers", export, "OK")
             Assert.Equal("""piet.devries@contoso.com"",""Piet de Vries; Sales"",""+31 10 5559999""", IO.File.ReadAllLines(export)(2))
@@ -80,6 +83,9 @@ Public Class ReportsAndCsvTests
             Assert.Equal("Transport NV", CStr(created.Element("Company")))
             ui.Click("btnExImExportContacts", file, "OK")
             Assert.Contains("""Transport NV"",""Transport NV""", IO.File.ReadAllLines(file))
+            ui.Check("chkExImCompany", False)
+            ui.Click("btnExImExportContacts", file, "OK")
+            Assert.Equal({"""DisplayName""", """Leverancier BV""", """Transport NV"""}, IO.File.ReadAllLines(file))
         End Using
         IO.File.Delete(file)
     End Sub
