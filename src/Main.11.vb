@@ -207,7 +207,7 @@ Partial Public Class Main
                         ' trustees of the first selected folder only. The first 40 characters are
                         ' taken as the User column; a shorter line throws and is reported by the
                         ' Catch below.
-                        lstFoldersUsersFolder.Items.Add(item.ToString.Substring(0, 40))
+                        lstFoldersUsersFolder.Items.Add(item.ToString.TrimStart(ControlChars.Lf).Substring(0, 40))
                     End If
                 Next
 

@@ -445,7 +445,7 @@ Partial Public Class Main
                 Dim lstVariables As New ListBox
 
                 txtOutput.Text = strOutput.ToString
-                lstVariables.Items.AddRange((txtOutput.Text).Split(ControlChars.Cr))
+                lstVariables.Items.AddRange((txtOutput.Text).Replace(ControlChars.Lf, "").Split(ControlChars.Cr))
 
                 ' This is the position of the output line being read. It counts every split item,
                 ' including blank ones, so it relies on the fixed one-line-per-property order of

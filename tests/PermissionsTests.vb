@@ -82,7 +82,7 @@ Public Class PermissionsTests
             Assert.Equal({"\Inbox", "\Calendar", "\Contacts", "\Inbox\Projects", "\Archive"}, ui.Items("lstFoldersUser"))
             ui.SelectItems("lstFoldersUser", "\Calendar", "\Inbox\Projects")
             ui.Click("btnFoldersGetFolderPermission")
-            Assert.Equal({"Default", "Anonymous", "Piet de Vries"}, ui.Items("lstFoldersUsersFolder").Select(Function(u) u.Trim()))
+            Assert.Equal({"Default", "Anonymous", "Piet de Vries"}, ui.Items("lstFoldersUsersFolder").Select(Function(u) u.TrimEnd()))
             Assert.All(ui.Items("lstFoldersUsersFolder"), Sub(u) Assert.Equal(40, u.Length))
             Assert.StartsWith("Folder: \Calendar" & vbCrLf, ui.Text("txtFoldersOutput"))
             Assert.Contains("Folder: \Inbox\Projects", ui.Text("txtFoldersOutput"))

@@ -127,7 +127,7 @@ Namespace System.Management.Automation
             Dim found As IEnumerable(Of PSObj)
             If c.Flag("ReturnDeletedUsers") Then
                 Dim search As String = c.Text("SearchString")
-                found = c.Tenant.OfKind("Recipient").Where(Function(r) r.Flag("IsDeleted") AndAlso (r.Text("UserPrincipalName").IndexOf(search, StringComparison.OrdinalIgnoreCase) >= 0 OrElse r.Text("DisplayName").IndexOf(search, StringComparison.OrdinalIgnoreCase) >= 0))
+                found = c.Tenant.OfKind("Recipient").Where(Function(r) r.Flag("IsDeleted") AndAlso (r.Text("UserPrincipalName").StartsWith(search, StringComparison.OrdinalIgnoreCase) OrElse r.Text("DisplayName").StartsWith(search, StringComparison.OrdinalIgnoreCase)))
             ElseIf c.Has("UserPrincipalName") Then
                 found = {MsolFind(c, c.Required("UserPrincipalName"))}
             Else
