@@ -322,7 +322,7 @@ Partial Public Class Main
             Return False
         End If
         EmailDotIndex = strEmailAdres.LastIndexOf("."c)
-        If EmailDotIndex < 0 Or EmailDotIndex > strEmailAdres.Length - 3 Or strEmailAdres.Length - EmailDotIndex > 5 Then
+        If EmailDotIndex < 0 Or EmailDotIndex > strEmailAdres.Length - 3 Or strEmailAdres.Length - EmailDotIndex > 18 Then
             'foute TLD
             MessageBox.Show("RFC check: Wrong emailaddress '" & strEmailAdres & "'")
             Return False

@@ -549,11 +549,13 @@ Partial Public Class Main
                 Exit Sub
             End If
 
-            '--We need to extend one day to get the report up to the last second. So 1 day was added to the day picker and bypass this feature
+            '--We need to extend one day to get the report up to the last second.
+            ' The dates are passed without a time, so the end date is the day after To: the To day
+            ' is covered up to its last second.
+            Dim datMessageTraceEnd As Date = ReportsMessageDateTo.Value.AddDays(1)
             If (ReportsMessageDateFrom.Value.Date = ReportsMessageDateTo.Value.Date) Then
-                ' The dates are passed without a time, so equal From and To dates would cover no
-                ' time at all; moving To one day later covers the whole day. The picker keeps the
-                ' new value, so a later run uses the widened range.
+                ' With equal dates the To picker also moves one day on. It keeps the new value, so
+                ' a later run covers both days.
                 ReportsMessageDateTo.Value = ReportsMessageDateTo.Value.AddDays(1)
             End If
 
@@ -569,14 +571,14 @@ Partial Public Class Main
             'Add the lines to the script to connect to the server
             If rdoMailSendFrom.Checked Then
                 'Sender selected
-                strOffice365Script = strOffice365Script & "Get-MessageTrace -senderaddress " & QuoteScriptValue(txtReportMessageTrackIdentity.Text) & " -startdate " & ReportsMessageDateFrom.Value.Month & "/" & ReportsMessageDateFrom.Value.Day & "/" & ReportsMessageDateFrom.Value.Year & " -enddate " & ReportsMessageDateTo.Value.Month & "/" & ReportsMessageDateTo.Value.Day & "/" & ReportsMessageDateTo.Value.Year & " | fl"
+                strOffice365Script = strOffice365Script & "Get-MessageTrace -senderaddress " & QuoteScriptValue(txtReportMessageTrackIdentity.Text) & " -startdate " & ReportsMessageDateFrom.Value.Month & "/" & ReportsMessageDateFrom.Value.Day & "/" & ReportsMessageDateFrom.Value.Year & " -enddate " & datMessageTraceEnd.Month & "/" & datMessageTraceEnd.Day & "/" & datMessageTraceEnd.Year & " | fl"
             End If
 
             ' The two checks are independent; with neither radio button checked, no trace command
             ' is added.
             If rdoMailSendTo.Checked Then
                 'Recipient selected
-                strOffice365Script = strOffice365Script & "Get-MessageTrace -recipientaddress " & QuoteScriptValue(txtReportMessageTrackIdentity.Text) & " -startdate " & ReportsMessageDateFrom.Value.Month & "/" & ReportsMessageDateFrom.Value.Day & "/" & ReportsMessageDateFrom.Value.Year & " -enddate " & ReportsMessageDateTo.Value.Month & "/" & ReportsMessageDateTo.Value.Day & "/" & ReportsMessageDateTo.Value.Year & " | fl"
+                strOffice365Script = strOffice365Script & "Get-MessageTrace -recipientaddress " & QuoteScriptValue(txtReportMessageTrackIdentity.Text) & " -startdate " & ReportsMessageDateFrom.Value.Month & "/" & ReportsMessageDateFrom.Value.Day & "/" & ReportsMessageDateFrom.Value.Year & " -enddate " & datMessageTraceEnd.Month & "/" & datMessageTraceEnd.Day & "/" & datMessageTraceEnd.Year & " | fl"
             End If
 
             'Close the connection

@@ -142,9 +142,6 @@ Partial Public Class Main
         Try
             results = pipeline.Invoke()
 
-            'close the runspace
-            runspace.Close()
-
             ' convert the script result into a single string
             MyStringBuilder.Length = 0
             For Each result In results
@@ -183,6 +180,9 @@ Partial Public Class Main
             debug.txtDebug.AppendText(ex.Message & " : " & positionMessage & vbCrLf)
             shtErrorDetected = 99
             RunScript = ""
+        Finally
+            'close the runspace
+            runspace.Close()
         End Try
 
 

@@ -137,17 +137,18 @@ Partial Public Class Main
     Try
       Using sw As StreamWriter = New StreamWriter(FileName)
         For i As Integer = DataArray.GetLowerBound(0) To DataArray.GetUpperBound(0)
-          ' Every field is wrapped in quotes: a row a, b, c is written as "a","b","c".
+          ' Every field is wrapped in quotes, and a quote in it doubled: a row a, b, c is written
+          ' as "a","b","c".
           If i <> 0 Then                                      ' eerste regel geeft aantallen, dus niet opslaan
             For j As Integer = DataArray.GetLowerBound(1) To DataArray.GetUpperBound(1)
               If j = DataArray.GetLowerBound(1) AndAlso j = DataArray.GetUpperBound(1) Then
-                line = """" & DataArray(i, j) & """"
+                line = """" & Replace(DataArray(i, j), """", """""") & """"
               ElseIf j = DataArray.GetLowerBound(1) Then
-                line = line & """" & DataArray(i, j) & ""","""
+                line = line & """" & Replace(DataArray(i, j), """", """""") & ""","""
               ElseIf j = DataArray.GetUpperBound(1) Then
-                line = line & DataArray(i, j) & """"
+                line = line & Replace(DataArray(i, j), """", """""") & """"
               Else
-                line = line & DataArray(i, j) & ""","""
+                line = line & Replace(DataArray(i, j), """", """""") & ""","""
               End If
             Next
             sw.WriteLine(line)
@@ -271,13 +272,12 @@ Partial Public Class Main
 
     'delete record from array, strUsersAndPass
     '"Empty out" seleted item, but where is the selected item, take the first userpass in the array.....
-    cmbUserName.Text = ""
-    txtPass.Text = ""
-
     shtUsersCounter = shtUsersCounter - 1
     'delete from the strUsersAndPass() the at conmbo selected entry at index
     strUsersAndPass(cmbUserName.SelectedIndex, 0) = ""
     strUsersAndPass(cmbUserName.SelectedIndex, 1) = ""
+    cmbUserName.Text = ""
+    txtPass.Text = ""
 
     'copy up any records which are not empty, to avoid empty cracks
     SaveIniFile()
@@ -306,6 +306,7 @@ Partial Public Class Main
   Private Sub cmbUserName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbUserName.SelectedIndexChanged
     ' SelectedIndex equals the array row only while the rows are packed from 0 without gaps,
     ' because the combobox is filled in array order and skips empty rows.
+    If cmbUserName.SelectedIndex = -1 Then Exit Sub
     txtPass.Text = strUsersAndPass(cmbUserName.SelectedIndex, 1)
     blnChangedUserEmailAlias = True
   End Sub

@@ -520,6 +520,7 @@ Partial Public Class Main
             Catch ex As Exception
                 System.Windows.Forms.MessageBox.Show(String.Format("Error: {0}", ex.Message), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
+            If strTempObjectID = "" Then Continue For
 
             'run remove-msoluser
             System.Windows.Forms.Application.DoEvents()

@@ -14,7 +14,7 @@ Partial Public Class Main
         If lstUpdateUserIdentity.Items.Count < 1 Then
             MessageBox.Show("No User(s) added!", "Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
-        ElseIf chkUpdateUser03.Checked = True And txtUpdateUserDisplayName.Text = "" Then
+        ElseIf chkUpdateUser03.Checked = True And txtUpdateUserDisplayName.Text.Trim = "" Then
             MessageBox.Show("'Displayname' can't be empty!", "Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         ElseIf chkUpdateUser15.Checked = True And cmbUpdateUserLocation.SelectedIndex < 0 Then

@@ -41,8 +41,9 @@ Public Class ManageUsersTests
     End Sub
 
     <Fact>
-    Public Sub AnInvalidOrTakenAliasDoesNotReachTheMailbox()
+    Public Sub AnInvalidOrTakenAliasDoesNotReachTheMailboxButALongDomainEndingDoes()
         Using ui As New Ui()
+            ui.EditTenant(Sub(doc) doc.Root.Elements("AcceptedDomain").Last().AddAfterSelf(New XElement("AcceptedDomain", New XElement("Name", "contoso.company"), New XElement("DomainName", "contoso.company"))))
             ui.SetText("txtSecEmailDetailsIdentity", "jan.jansen@contoso.com")
             ui.Click("btnSecEmailGetEmailaddresses")
             ui.SelectItems("lstSecEmailDomains", "contoso.com")
@@ -52,6 +53,10 @@ Public Class ManageUsersTests
             ui.Click("btnSecEmailAddAlias", "Yes")
             Assert.Equal(3, Addresses(ui, "jan.jansen").Length)
             Assert.DoesNotContain("smtp:piet.devries@contoso.com", ui.Items("lstSecEmailSecondaryAdresses"))
+            ui.SelectItems("lstSecEmailDomains", "contoso.company")
+            ui.SetText("txtSecEmailAlias", "jj")
+            ui.Click("btnSecEmailAddAlias", "Yes")
+            Assert.Contains("smtp:jj@contoso.company", Addresses(ui, "jan.jansen"))
         End Using
     End Sub
 

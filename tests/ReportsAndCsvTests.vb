@@ -147,7 +147,7 @@ Public Class ReportsAndCsvTests
             ui.Click("btnGetUsers")
             ui.SelectItems("lstBoxUserslist", "jan.jansen@contoso.com")
             ui.Click("btnReportMessageTrackAdd")
-            SetDates(ui, #12/1/2026#, #12/9/2026#)
+            SetDates(ui, #12/1/2026#, #12/8/2026#)
             ui.Click("btnApplyMessageTracking")
             Dim output As String = ui.Text("txtMessageTrackingReportsOutput")
             Assert.Contains("Subject          : Order 1001", output)
