@@ -141,14 +141,15 @@ Partial Public Class Main
           ' as "a","b","c".
           If i <> 0 Then                                      ' eerste regel geeft aantallen, dus niet opslaan
             For j As Integer = DataArray.GetLowerBound(1) To DataArray.GetUpperBound(1)
+              Dim strVeld As String = Replace(DataArray(i, j), """", """""")
               If j = DataArray.GetLowerBound(1) AndAlso j = DataArray.GetUpperBound(1) Then
-                line = """" & Replace(DataArray(i, j), """", """""") & """"
+                line = """" & strVeld & """"
               ElseIf j = DataArray.GetLowerBound(1) Then
-                line = line & """" & Replace(DataArray(i, j), """", """""") & ""","""
+                line = line & """" & strVeld & ""","""
               ElseIf j = DataArray.GetUpperBound(1) Then
-                line = line & Replace(DataArray(i, j), """", """""") & """"
+                line = line & strVeld & """"
               Else
-                line = line & Replace(DataArray(i, j), """", """""") & ""","""
+                line = line & strVeld & ""","""
               End If
             Next
             sw.WriteLine(line)
