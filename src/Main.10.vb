@@ -293,7 +293,7 @@ Partial Public Class Main
     ''' message box before returning False, so callers show nothing further.
     ''' </summary>
     Private Function IsGeldigEmailAdres(ByVal strEmailAdres As String) As Boolean
-        Dim EmailMakkerIndex As Integer
+        Dim EmailAtIndex As Integer
         Dim EmailDotIndex As Integer
         If strEmailAdres Is Nothing OrElse strEmailAdres.Length = 0 Then Return False
 
@@ -309,14 +309,14 @@ Partial Public Class Main
             Return False
         End If
 
-        EmailMakkerIndex = strEmailAdres.IndexOf("@"c)
-        If EmailMakkerIndex <= 0 Or EmailMakkerIndex >= strEmailAdres.Length - 4 Then
+        EmailAtIndex = strEmailAdres.IndexOf("@"c)
+        If EmailAtIndex <= 0 Or EmailAtIndex >= strEmailAdres.Length - 4 Then
             ' @ niet gevonden of gevonden op begin of bibna einde : 'niet ok'
             MessageBox.Show("RFC Check: Wrong emailaddress '" & strEmailAdres & "'")
             Return False
         End If
 
-        If strEmailAdres.IndexOf("@"c, EmailMakkerIndex + 1) >= 0 Then
+        If strEmailAdres.IndexOf("@"c, EmailAtIndex + 1) >= 0 Then
             'meer dan 1 @ send? dan ook fout 
             MessageBox.Show("RFC Check: Wrong emailaddress '" & strEmailAdres & "'")
             Return False
@@ -329,7 +329,7 @@ Partial Public Class Main
         End If
         ' The check on '@' above guarantees at least 4 characters follow it, so this Substring
         ' cannot run past the end.
-        If strEmailAdres.Substring(EmailMakkerIndex + 1, 1) = "." Then
+        If strEmailAdres.Substring(EmailAtIndex + 1, 1) = "." Then
             ' de @ mag niet gevolgd worden door een .; Dan ook Not ok.
             MessageBox.Show("RFC check: Wrong emailaddress '" & strEmailAdres & "'")
             Return False

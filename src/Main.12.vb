@@ -2,16 +2,16 @@ Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
     Private Sub ReportsMessageDateTo_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReportsMessageDateTo.ValueChanged
-        Dim lngNow As Date
-        Dim lngChange As Date
+        Dim datNow As Date
+        Dim datChange As Date
 
         ' Converting through ToShortDateString and back with CDate drops the time of day, so only
         ' whole calendar days are compared. A date 15 days back shows the notice; 14 days back
         ' does not. The chosen date is kept either way.
-        lngChange = CDate(ReportsMessageDateTo.Value.ToShortDateString)
-        lngNow = CDate(Now.ToShortDateString)
+        datChange = CDate(ReportsMessageDateTo.Value.ToShortDateString)
+        datNow = CDate(Now.ToShortDateString)
 
-        If DateDiff(DateInterval.Day, lngChange, lngNow) > 14 Then
+        If DateDiff(DateInterval.Day, datChange, datNow) > 14 Then
             MessageBox.Show(("Date difference more than 2 weeks to the current Date can give no results!"), "Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If

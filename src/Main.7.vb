@@ -149,15 +149,15 @@ Partial Public Class Main
                 lstVariables.Items.AddRange((txtOutput.Text).Split(ControlChars.Cr))
 
                 '~~> Add items to textbox
-                For Each shtLstItem In lstVariables.Items
+                For Each strLstItem In lstVariables.Items
 
-                    If shtLstItem.ToString.Trim <> "" Then
+                    If strLstItem.ToString.Trim <> "" Then
 
-                        txtForwardOutput.Text &= shtLstItem.ToString & vbNewLine
+                        txtForwardOutput.Text &= strLstItem.ToString & vbNewLine
 
                     End If
 
-                Next shtLstItem
+                Next strLstItem
 
                 '~~> Clear and dispose items
                 txtOutput.Text = ""
@@ -223,19 +223,19 @@ Partial Public Class Main
                 lstVariables.Items.AddRange((txtOutput.Text).Split(ControlChars.Cr))
 
                 '~~> Add items to listbox
-                For Each shtLstItem In lstVariables.Items
+                For Each strLstItem In lstVariables.Items
 
                     ' Format-Table output contains a "Name" header, a dashed underline and blank
                     ' lines. Only the domain names are kept, in lower case.
-                    If shtLstItem.ToString.Trim <> "" And _
-                    Not shtLstItem.ToString.Trim.StartsWith("---") And _
-                    shtLstItem.ToString.Trim.ToLower <> "name" Then
+                    If strLstItem.ToString.Trim <> "" And _
+                    Not strLstItem.ToString.Trim.StartsWith("---") And _
+                    strLstItem.ToString.Trim.ToLower <> "name" Then
 
-                        lstChangeLoginDomains.Items.Add(shtLstItem.ToString.ToLower.Trim)
+                        lstChangeLoginDomains.Items.Add(strLstItem.ToString.ToLower.Trim)
 
                     End If
 
-                Next shtLstItem
+                Next strLstItem
 
                 '~~> Clear and dispose items
                 txtOutput.Text = ""
@@ -407,7 +407,7 @@ Partial Public Class Main
 
         strOffice365Script &= "$user = get-msoluser -userprincipalname """ & EscapePS(CurrentUser) & """" & vbNewLine
         ' Each property is printed on its own line, and $test stands in for a null value. This
-        ' keeps one output item per property in a fixed order. The order must match the strCounter
+        ' keeps one output item per property in a fixed order. The order must match the shtCounter
         ' positions below, from 0 for first name to 14 for usage location.
         strOffice365Script &= "$test = """"" & vbNewLine
         strOffice365Script &= "if ( $user.firstname -eq $null ) {$test} else {$user.firstname}" & vbNewLine
@@ -450,74 +450,74 @@ Partial Public Class Main
                 ' This is the position of the output line being read. It counts every split item,
                 ' including blank ones, so it relies on the fixed one-line-per-property order of
                 ' the script.
-                Dim strCounter As Int16 = 0
+                Dim shtCounter As Int16 = 0
                 '~~> Fill in the fields
-                For Each shtLstItem In lstVariables.Items
+                For Each strLstItem In lstVariables.Items
 
-                    If strCounter = 0 Then
-                        txtUpdateUserFirstName.Text = shtLstItem
+                    If shtCounter = 0 Then
+                        txtUpdateUserFirstName.Text = strLstItem
                     End If
-                    If strCounter = 1 Then
-                        txtUpdateUserLastName.Text = shtLstItem
+                    If shtCounter = 1 Then
+                        txtUpdateUserLastName.Text = strLstItem
                     End If
-                    If strCounter = 2 Then
-                        txtUpdateUserDisplayName.Text = shtLstItem
+                    If shtCounter = 2 Then
+                        txtUpdateUserDisplayName.Text = strLstItem
                     End If
-                    If strCounter = 3 Then
-                        txtUpdateUserTitle.Text = shtLstItem
+                    If shtCounter = 3 Then
+                        txtUpdateUserTitle.Text = strLstItem
                     End If
-                    If strCounter = 4 Then
-                        txtUpdateUserDepartment.Text = shtLstItem
+                    If shtCounter = 4 Then
+                        txtUpdateUserDepartment.Text = strLstItem
                     End If
-                    If strCounter = 5 Then
-                        txtUpdateUserOffice.Text = shtLstItem
+                    If shtCounter = 5 Then
+                        txtUpdateUserOffice.Text = strLstItem
                     End If
-                    If strCounter = 6 Then
-                        txtUpdateUserPhoneNumber.Text = shtLstItem
+                    If shtCounter = 6 Then
+                        txtUpdateUserPhoneNumber.Text = strLstItem
                     End If
-                    If strCounter = 7 Then
-                        txtUpdateUserMobileNumber.Text = shtLstItem
+                    If shtCounter = 7 Then
+                        txtUpdateUserMobileNumber.Text = strLstItem
                     End If
-                    If strCounter = 8 Then
-                        txtUpdateUserFax.Text = shtLstItem
+                    If shtCounter = 8 Then
+                        txtUpdateUserFax.Text = strLstItem
                     End If
-                    If strCounter = 9 Then
-                        txtUpdateUserStreetAddress.Text = shtLstItem
+                    If shtCounter = 9 Then
+                        txtUpdateUserStreetAddress.Text = strLstItem
                     End If
-                    If strCounter = 10 Then
-                        txtUpdateUserPostalCode.Text = shtLstItem
+                    If shtCounter = 10 Then
+                        txtUpdateUserPostalCode.Text = strLstItem
                     End If
-                    If strCounter = 11 Then
-                        txtUpdateUserCity.Text = shtLstItem
+                    If shtCounter = 11 Then
+                        txtUpdateUserCity.Text = strLstItem
                     End If
-                    If strCounter = 12 Then
-                        txtUpdateUserState.Text = shtLstItem
+                    If shtCounter = 12 Then
+                        txtUpdateUserState.Text = strLstItem
                     End If
-                    If strCounter = 13 Then
+                    If shtCounter = 13 Then
                         ' A blank country leaves the combo text as it was instead of clearing it.
-                        If shtLstItem.trim <> "" Then
-                            cmbUpdateUserCountry.Text = shtLstItem
+                        If strLstItem.trim <> "" Then
+                            cmbUpdateUserCountry.Text = strLstItem
                         End If
                     End If
-                    If strCounter = 14 Then
-                        If shtLstItem <> "" Then
-                            Dim strNR As Int16 = 0
+                    If shtCounter = 14 Then
+                        If strLstItem <> "" Then
+                            Dim shtNR As Int16 = 0
                             ' Rows 0 to 245 of strLanden are scanned, so it must have at least 246
                             ' rows. The matching row number becomes the combo index, so the row
                             ' order must follow the order of the cmbUpdateUserLocation items. If
                             ' nothing matches, the current selection stays.
-                            For strNR = 0 To 245
-                                If strLanden(strNR, 1) = shtLstItem.ToString.Trim.ToUpper Then
-                                    cmbUpdateUserLocation.SelectedIndex = strNR
+                            For shtNR = 0 To 245
+                                If strLanden(shtNR, 1) = strLstItem.ToString.Trim.ToUpper Then
+                                    cmbUpdateUserLocation.SelectedIndex = shtNR
                                     Exit For
                                 End If
                             Next
                         End If
                     End If
 
-                    strCounter += 1
+                    shtCounter += 1
 
-                Next shtLstItem
+                Next strLstItem
 
                 '~~> Clear and dispose items
                 txtOutput.Text = ""

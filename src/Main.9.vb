@@ -36,15 +36,15 @@ Partial Public Class Main
             ' value goes to ErrorMessage and the list stays empty.
             If shtErrorDetected < 1 Then
 
-                Dim strTextbox As New TextBox
-                Dim strListboxSource As New ListBox
-                strTextbox.Text = strOffice365Output.ToString
+                Dim objOutput As New TextBox
+                Dim lstBoxOutput As New ListBox
+                objOutput.Text = strOffice365Output.ToString
                 ' The output is split on carriage returns only. Trim below removes the line feed
                 ' left at the start of each piece. Output holding only line feeds would stay a
                 ' single item.
-                strListboxSource.Items.AddRange(strTextbox.Text.Split(ControlChars.Cr))
+                lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
-                For Each siUserinput In strListboxSource.Items
+                For Each siUserinput In lstBoxOutput.Items
                     ' Drops blank lines, the Format-Table header "Name" and its dashed underline,
                     ' leaving one group name per item. A group named exactly "Name", in any case,
                     ' is dropped as well.
@@ -59,10 +59,10 @@ Partial Public Class Main
                 ' whenever the list has entries.
                 If lstSharedStep2DistributionGroups.Items.Count > 0 Then lstSharedStep2DistributionGroups.SelectedIndex = 0
 
-                strTextbox.Text = ""
-                strListboxSource.Items.Clear()
-                strTextbox.Dispose()
-                strListboxSource.Dispose()
+                objOutput.Text = ""
+                lstBoxOutput.Items.Clear()
+                objOutput.Dispose()
+                lstBoxOutput.Dispose()
             Else
                 ErrorMessage(shtErrorDetected)
             End If
@@ -276,12 +276,12 @@ Partial Public Class Main
 
             If shtErrorDetected < 1 Then
 
-                Dim strTextbox As New TextBox
-                Dim strListboxSource As New ListBox
-                strTextbox.Text = strOffice365Output.ToString
-                strListboxSource.Items.AddRange(strTextbox.Text.Split(ControlChars.Cr))
+                Dim objOutput As New TextBox
+                Dim lstBoxOutput As New ListBox
+                objOutput.Text = strOffice365Output.ToString
+                lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
-                For Each siUserinput In strListboxSource.Items
+                For Each siUserinput In lstBoxOutput.Items
                     If Not siUserinput.ToString.Trim = "" And _
                     Not siUserinput.ToString.Trim.StartsWith("---") And _
                     Not siUserinput.ToString.Trim.ToLower = "name" Then
@@ -291,10 +291,10 @@ Partial Public Class Main
 
                 If lstSharedStep3DistributionGroups.Items.Count > 0 Then lstSharedStep3DistributionGroups.SelectedIndex = 0
 
-                strTextbox.Text = ""
-                strListboxSource.Items.Clear()
-                strTextbox.Dispose()
-                strListboxSource.Dispose()
+                objOutput.Text = ""
+                lstBoxOutput.Items.Clear()
+                objOutput.Dispose()
+                lstBoxOutput.Dispose()
             Else
                 ErrorMessage(shtErrorDetected)
             End If
@@ -332,12 +332,12 @@ Partial Public Class Main
 
             If shtErrorDetected < 1 Then
 
-                Dim strTextbox As New TextBox
-                Dim strListboxSource As New ListBox
-                strTextbox.Text = strOffice365Output.ToString
-                strListboxSource.Items.AddRange(strTextbox.Text.Split(ControlChars.Cr))
+                Dim objOutput As New TextBox
+                Dim lstBoxOutput As New ListBox
+                objOutput.Text = strOffice365Output.ToString
+                lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
-                For Each siUserinput In strListboxSource.Items
+                For Each siUserinput In lstBoxOutput.Items
                     ' Also drops the "PrimarySmtpAddress" header that Format-Table prints for this
                     ' query.
                     If Not siUserinput.ToString.Trim = "" And _
@@ -350,10 +350,10 @@ Partial Public Class Main
 
                 If lstSharedStep3DistributionMembers.Items.Count > 0 Then lstSharedStep3DistributionMembers.SelectedIndex = 0
 
-                strTextbox.Text = ""
-                strListboxSource.Items.Clear()
-                strTextbox.Dispose()
-                strListboxSource.Dispose()
+                objOutput.Text = ""
+                lstBoxOutput.Items.Clear()
+                objOutput.Dispose()
+                lstBoxOutput.Dispose()
             Else
                 ErrorMessage(shtErrorDetected)
             End If
