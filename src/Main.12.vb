@@ -686,7 +686,7 @@ Opruimen:
     ''' Parses the chosen file with its detected delimiter and passes the result to
     ''' TweeDimensionaalArrayToCSV with an empty target name. It makes no RunScript call.
     ''' </summary>
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Testbutton.Click
+    Private Sub Testbutton_Click(sender As System.Object, e As System.EventArgs) Handles Testbutton.Click
         Dim strImportFile1 As String
         Dim objCSVNaarExcel As CsvNaarExcel
         Dim CSVScheidingsTeken As String

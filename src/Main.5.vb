@@ -199,7 +199,7 @@ Partial Public Class Main
 
 #Region "User"
 
-    Private Sub btnUserDetailsProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetUserDetails.Click
+    Private Sub btnGetUserDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetUserDetails.Click
         ' With an empty identity the whole handler does nothing, and the buttons are never
         ' disabled.
         If txtUserDetailsIdentity.Text <> "" Then
@@ -245,7 +245,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub btnUserDetailsAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddUserDetails.Click
+    Private Sub btnAddUserDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddUserDetails.Click
         ' With nothing selected, CStr gives an empty string, so the identity box is cleared.
         txtUserDetailsIdentity.Text = CStr(lstBoxUserslist.SelectedItem)
     End Sub
@@ -254,7 +254,7 @@ Partial Public Class Main
 
 #Region "Run Script"
 
-    Private Sub btnApplyRunScript_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApplyRunScript.Click
+    Private Sub btnApplyRunScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApplyRunScript.Click
         DisableButtonsOnForm()
         lblStatus.Text = "Working!"
         System.Windows.Forms.Application.DoEvents()
