@@ -29,10 +29,10 @@ Partial Public Class Main
                 ' disposed afterwards.
                 Dim TextBoxPlaceholder As New TextBox
                 Dim ListboxHolder As New ListBox
-                TextBoxPlaceholder.Text = result.ToString
+                TextBoxPlaceholder.Text = result
                 ' Output lines end in CR LF. Splitting on CR alone leaves an LF at the start of
                 ' each piece, which the Trim calls below remove.
-                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(Chr(13)))
+                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(ControlChars.Cr))
                 For Each Item In ListboxHolder.Items
                     ' StartsWith is case-sensitive, so both "SIP" and "sip" prefixes are tested to
                     ' keep SIP entries out of the address list.
@@ -65,8 +65,8 @@ Partial Public Class Main
                 If shtErrorDetected < 1 Then
                     Dim TextBoxPlaceholder As New TextBox
                     Dim ListboxHolder As New ListBox
-                    TextBoxPlaceholder.Text = result.ToString
-                    ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(Chr(13)))
+                    TextBoxPlaceholder.Text = result
+                    ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(ControlChars.Cr))
                     For Each Item In ListboxHolder.Items
                         ' Format-Table output carries a "Name" header and a dashed underline. Both
                         ' are skipped, and the domain names are stored lowercase.
@@ -152,8 +152,8 @@ Partial Public Class Main
             If shtErrorDetected < 1 Then
                 Dim TextBoxPlaceholder As New TextBox
                 Dim ListboxHolder As New ListBox
-                TextBoxPlaceholder.Text = result.ToString
-                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(Chr(13)))
+                TextBoxPlaceholder.Text = result
+                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(ControlChars.Cr))
                 For Each Item In ListboxHolder.Items
                     If Item.ToString.Trim <> "" And Item.ToString.Trim.StartsWith("SIP") = False And Item.ToString.Trim.StartsWith("sip") = False Then
                         lstSecEmailSecondaryAdresses.Items.Add(Item.ToString.Trim)
@@ -210,8 +210,8 @@ Partial Public Class Main
             If shtErrorDetected < 1 Then
                 Dim TextBoxPlaceholder As New TextBox
                 Dim ListboxHolder As New ListBox
-                TextBoxPlaceholder.Text = result.ToString
-                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(Chr(13)))
+                TextBoxPlaceholder.Text = result
+                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(ControlChars.Cr))
                 For Each Item In ListboxHolder.Items
                     If Item.ToString.Trim <> "" And Item.ToString.Trim.StartsWith("SIP") = False And Item.ToString.Trim.StartsWith("sip") = False Then
                         lstSecEmailSecondaryAdresses.Items.Add(Item.ToString.Trim)
@@ -267,8 +267,8 @@ Partial Public Class Main
             If shtErrorDetected < 1 Then
                 Dim TextBoxPlaceholder As New TextBox
                 Dim ListboxHolder As New ListBox
-                TextBoxPlaceholder.Text = result.ToString
-                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(Chr(13)))
+                TextBoxPlaceholder.Text = result
+                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(ControlChars.Cr))
                 For Each Item In ListboxHolder.Items
                     If Item.ToString.Trim <> "" And Item.ToString.Trim.StartsWith("SIP") = False And Item.ToString.Trim.StartsWith("sip") = False Then
                         lstSecEmailSecondaryAdresses.Items.Add(Item.ToString.Trim)
@@ -355,8 +355,8 @@ Partial Public Class Main
             If shtErrorDetected < 1 Then
                 Dim TextBoxPlaceholder As New TextBox
                 Dim ListboxHolder As New ListBox
-                TextBoxPlaceholder.Text = result.ToString
-                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(Chr(13)))
+                TextBoxPlaceholder.Text = result
+                ListboxHolder.Items.AddRange(TextBoxPlaceholder.Text.Split(ControlChars.Cr))
                 For Each Item In ListboxHolder.Items
                     If Item.ToString.Trim <> "" And Item.ToString.Trim.StartsWith("---") = False And Item.ToString.Trim.ToLower <> "name" Then
                         lstSecEmailDomains.Items.Add(Item.ToString.ToLower.Trim)

@@ -68,7 +68,7 @@ Partial Public Class Main
                 Dim txtOutputUsersList As New TextBox
                 Dim LstBoxFoldersList As New ListBox
 
-                txtOutputUsersList.Text = strReturnFolders.ToString
+                txtOutputUsersList.Text = strReturnFolders
 
                 ' Passing vbNewLine where a Char is expected uses only its first character, the
                 ' carriage return. Each piece therefore keeps a leading line feed, which the Trim
@@ -179,7 +179,7 @@ Partial Public Class Main
                 Dim txtOutputUsersList As New TextBox
                 Dim LstBoxFoldersList As New ListBox
 
-                txtOutputUsersList.Text = strReturnFolders.ToString
+                txtOutputUsersList.Text = strReturnFolders
 
                 LstBoxFoldersList.Items.AddRange(txtOutputUsersList.Text.Split(vbNewLine))
 
@@ -466,7 +466,7 @@ Partial Public Class Main
                 Dim txtOutputMailboxsizeList As New TextBox
                 Dim LstBoxMailboxsizeList As New ListBox
 
-                txtOutputMailboxsizeList.Text = strReturnMailboxsizes.ToString
+                txtOutputMailboxsizeList.Text = strReturnMailboxsizes
 
                 LstBoxMailboxsizeList.Items.AddRange(txtOutputMailboxsizeList.Text.Split(vbNewLine))
 
@@ -601,7 +601,7 @@ Partial Public Class Main
                     Dim txtOutputMessageTrace As New TextBox
                     Dim LstBoxMessageTrace As New ListBox
 
-                    txtOutputMessageTrace.Text = strReturnMessageTrace.ToString
+                    txtOutputMessageTrace.Text = strReturnMessageTrace
 
                     LstBoxMessageTrace.Items.AddRange(txtOutputMessageTrace.Text.Split(vbNewLine))
 

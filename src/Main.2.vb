@@ -250,7 +250,6 @@ Partial Public Class Main
             End If
 
         Next
-        FilterListboxFunctie = FilterListboxFunctie
 
     End Function
 

@@ -17,56 +17,56 @@ Partial Public Class Main
       ' Single quotes are doubled because the path sits inside a PowerShell single-quoted string,
       ' so a name like O'Brien.csv stays one literal; -LiteralPath keeps characters such as [ and
       ' ] in the name from being read as wildcards.
-      Powershell &= ("$csv = Get-Item -LiteralPath '" & Replace(strFileName, "'", "''") & "'") & Chr(13) & Chr(10)
-      Powershell &= ("$excel = New-Object -ComObject excel.application") & Chr(13) & Chr(10)
-      Powershell &= ("$excel.visible = $true") & Chr(13) & Chr(10)
-      Powershell &= ("$workbook = $excel.Workbooks.Add()") & Chr(13) & Chr(10)
-      Powershell &= ("$worksheet = $workbook.worksheets.Item(1)") & Chr(13) & Chr(10)
-      Powershell &= ("$worksheet.Name = $csv.basename") & Chr(13) & Chr(10)
-      Powershell &= ("$arrFormats = @()") & Chr(13) & Chr(10)
+      Powershell &= "$csv = Get-Item -LiteralPath '" & Replace(strFileName, "'", "''") & "'" & vbCrLf
+      Powershell &= "$excel = New-Object -ComObject excel.application" & vbCrLf
+      Powershell &= "$excel.visible = $true" & vbCrLf
+      Powershell &= "$workbook = $excel.Workbooks.Add()" & vbCrLf
+      Powershell &= "$worksheet = $workbook.worksheets.Item(1)" & vbCrLf
+      Powershell &= "$worksheet.Name = $csv.basename" & vbCrLf
+      Powershell &= "$arrFormats = @()" & vbCrLf
       ' Every one of 255 columns gets format 2, Excel's text format, so values such as leading
       ' zeros or long numbers stay as written.
-      Powershell &= ("$columnCount = 255 #$worksheet.Cells.Columns.Count") & Chr(13) & Chr(10)
-      Powershell &= ("for ($i=1;$i -le $columnCount; $i++) {$arrFormats += 2}") & Chr(13) & Chr(10)
-      Powershell &= ("$TxtConnector = (""TEXT;"" + $csv.fullname)") & Chr(13) & Chr(10)
-      Powershell &= ("$Connector = $worksheet.QueryTables.add($TxtConnector,$worksheet.Range(""A1""))") & Chr(13) & Chr(10)
-      Powershell &= ("$query = $worksheet.QueryTables.item($Connector.name)") & Chr(13) & Chr(10)
+      Powershell &= "$columnCount = 255 #$worksheet.Cells.Columns.Count" & vbCrLf
+      Powershell &= "for ($i=1;$i -le $columnCount; $i++) {$arrFormats += 2}" & vbCrLf
+      Powershell &= "$TxtConnector = (""TEXT;"" + $csv.fullname)" & vbCrLf
+      Powershell &= "$Connector = $worksheet.QueryTables.add($TxtConnector,$worksheet.Range(""A1""))" & vbCrLf
+      Powershell &= "$query = $worksheet.QueryTables.item($Connector.name)" & vbCrLf
       ' International(5) is the Windows list separator, so files split on ";" in locales that use
       ' it, as well as on commas.
-      Powershell &= ("$query.TextFileOtherDelimiter = $Excel.Application.International(5)") & Chr(13) & Chr(10)
-      Powershell &= ("$query.TextFileCommaDelimiter = $True") & Chr(13) & Chr(10)
+      Powershell &= "$query.TextFileOtherDelimiter = $Excel.Application.International(5)" & vbCrLf
+      Powershell &= "$query.TextFileCommaDelimiter = $True" & vbCrLf
       ' Parse type 1 is delimited text rather than fixed width.
-      Powershell &= ("$query.TextFileParseType  = 1") & Chr(13) & Chr(10)
-      Powershell &= ("$query.TextFileColumnDataTypes = $arrFormats") & Chr(13) & Chr(10)
-      Powershell &= ("$query.AdjustColumnWidth = 1") & Chr(13) & Chr(10)
-      Powershell &= ("$query.Refresh()") & Chr(13) & Chr(10)
+      Powershell &= "$query.TextFileParseType  = 1" & vbCrLf
+      Powershell &= "$query.TextFileColumnDataTypes = $arrFormats" & vbCrLf
+      Powershell &= "$query.AdjustColumnWidth = 1" & vbCrLf
+      Powershell &= "$query.Refresh()" & vbCrLf
       ' Deleting the query after Refresh keeps the imported cells but removes the link back to the
       ' CSV file.
-      Powershell &= ("$query.Delete()") & Chr(13) & Chr(10)
-      Powershell &= ("Remove-Item variable:arrFormats") & Chr(13) & Chr(10)
+      Powershell &= "$query.Delete()" & vbCrLf
+      Powershell &= "Remove-Item variable:arrFormats" & vbCrLf
       ' The COM objects are released and collected so the script's session does not keep an Excel
       ' process alive after the user closes it.
-      Powershell &= ("[System.Runtime.Interopservices.Marshal]::ReleaseComObject($worksheet)") & Chr(13) & Chr(10)
-      Powershell &= ("[System.Runtime.Interopservices.Marshal]::ReleaseComObject($workbook)") & Chr(13) & Chr(10)
-      Powershell &= ("[System.Runtime.Interopservices.Marshal]::ReleaseComObject($excel)") & Chr(13) & Chr(10)
-      Powershell &= ("[System.GC]::Collect() ") & Chr(13) & Chr(10)
-      Powershell &= ("[System.GC]::WaitForPendingFinalizers()") & Chr(13) & Chr(10)
+      Powershell &= "[System.Runtime.Interopservices.Marshal]::ReleaseComObject($worksheet)" & vbCrLf
+      Powershell &= "[System.Runtime.Interopservices.Marshal]::ReleaseComObject($workbook)" & vbCrLf
+      Powershell &= "[System.Runtime.Interopservices.Marshal]::ReleaseComObject($excel)" & vbCrLf
+      Powershell &= "[System.GC]::Collect() " & vbCrLf
+      Powershell &= "[System.GC]::WaitForPendingFinalizers()" & vbCrLf
 
       ' Only the script text is returned; running it is left to the caller.
       Return Powershell
     Else
-      Powershell &= ("$csv = Get-Item -LiteralPath '" & Replace(strFileName, "'", "''") & "'") & Chr(13) & Chr(10)
-      Powershell &= ("$excel = New-Object -ComObject excel.application") & Chr(13) & Chr(10)
-      Powershell &= ("$excel.visible = $true") & Chr(13) & Chr(10)
-      Powershell &= ("$workbook = $excel.Workbooks.Add()") & Chr(13) & Chr(10)
-      Powershell &= ("$worksheet = $workbook.worksheets.Item(1)") & Chr(13) & Chr(10)
-      Powershell &= ("$worksheet.Name = $csv.basename") & Chr(13) & Chr(10)
+      Powershell &= "$csv = Get-Item -LiteralPath '" & Replace(strFileName, "'", "''") & "'" & vbCrLf
+      Powershell &= "$excel = New-Object -ComObject excel.application" & vbCrLf
+      Powershell &= "$excel.visible = $true" & vbCrLf
+      Powershell &= "$workbook = $excel.Workbooks.Add()" & vbCrLf
+      Powershell &= "$worksheet = $workbook.worksheets.Item(1)" & vbCrLf
+      Powershell &= "$worksheet.Name = $csv.basename" & vbCrLf
 
-      Powershell &= ("[System.Runtime.Interopservices.Marshal]::ReleaseComObject($worksheet)") & Chr(13) & Chr(10)
-      Powershell &= ("[System.Runtime.Interopservices.Marshal]::ReleaseComObject($workbook)") & Chr(13) & Chr(10)
-      Powershell &= ("[System.Runtime.Interopservices.Marshal]::ReleaseComObject($excel)") & Chr(13) & Chr(10)
-      Powershell &= ("[System.GC]::Collect() ") & Chr(13) & Chr(10)
-      Powershell &= ("[System.GC]::WaitForPendingFinalizers()") & Chr(13) & Chr(10)
+      Powershell &= "[System.Runtime.Interopservices.Marshal]::ReleaseComObject($worksheet)" & vbCrLf
+      Powershell &= "[System.Runtime.Interopservices.Marshal]::ReleaseComObject($workbook)" & vbCrLf
+      Powershell &= "[System.Runtime.Interopservices.Marshal]::ReleaseComObject($excel)" & vbCrLf
+      Powershell &= "[System.GC]::Collect() " & vbCrLf
+      Powershell &= "[System.GC]::WaitForPendingFinalizers()" & vbCrLf
 
       Return Powershell
     End If

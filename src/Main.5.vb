@@ -147,7 +147,7 @@ Partial Public Class Main
                 Dim objOutput As New TextBox
                 Dim lstBoxOutput As New ListBox
 
-                objOutput.Text = strOffice365Result.ToString
+                objOutput.Text = strOffice365Result
                 ' The output is split on carriage return only. Each piece can still start with a
                 ' line feed, which the Trim below removes.
                 lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
@@ -223,7 +223,7 @@ Partial Public Class Main
                     Dim objOutput As New TextBox
                     Dim lstBoxOutput As New ListBox
 
-                    objOutput.Text = strOffice365Result.ToString
+                    objOutput.Text = strOffice365Result
                     lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
                     txtUserDetailsResult.Text = FilterListboxFunctie(lstBoxOutput, "komnooitvoor")
@@ -422,7 +422,7 @@ Partial Public Class Main
                 Dim objOutput As New TextBox
                 Dim lstBoxOutput As New ListBox
 
-                objOutput.Text = strOffice365Result.ToString
+                objOutput.Text = strOffice365Result
                 lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
                 For Each strItem As Object In lstBoxOutput.Items
@@ -492,7 +492,7 @@ Partial Public Class Main
                     Dim objOutput As New TextBox
                     Dim lstBoxOutput As New ListBox
 
-                    objOutput.Text = strOffice365Result.ToString
+                    objOutput.Text = strOffice365Result
                     lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
                     For Each strItem As Object In lstBoxOutput.Items

@@ -143,7 +143,7 @@ Partial Public Class Main
                 Dim txtOutput As New TextBox
                 Dim lstVariables As New ListBox
 
-                txtOutput.Text = strOutput.ToString
+                txtOutput.Text = strOutput
                 ' The output is split on carriage returns into a throwaway ListBox. Lines that are
                 ' only whitespace are dropped below.
                 lstVariables.Items.AddRange((txtOutput.Text).Split(ControlChars.Cr))
@@ -219,7 +219,7 @@ Partial Public Class Main
                 Dim txtOutput As New TextBox
                 Dim lstVariables As New ListBox
 
-                txtOutput.Text = strOutput.ToString
+                txtOutput.Text = strOutput
                 lstVariables.Items.AddRange((txtOutput.Text).Split(ControlChars.Cr))
 
                 '~~> Add items to listbox
@@ -444,7 +444,7 @@ Partial Public Class Main
                 Dim txtOutput As New TextBox
                 Dim lstVariables As New ListBox
 
-                txtOutput.Text = strOutput.ToString
+                txtOutput.Text = strOutput
                 lstVariables.Items.AddRange((txtOutput.Text).Replace(ControlChars.Lf, "").Split(ControlChars.Cr))
 
                 ' This is the position of the output line being read. It counts every split item,

@@ -38,7 +38,7 @@ Partial Public Class Main
 
                 Dim objOutput As New TextBox
                 Dim lstBoxOutput As New ListBox
-                objOutput.Text = strOffice365Output.ToString
+                objOutput.Text = strOffice365Output
                 ' The output is split on carriage returns only. Trim below removes the line feed
                 ' left at the start of each piece. Output holding only line feeds would stay a
                 ' single item.
@@ -278,7 +278,7 @@ Partial Public Class Main
 
                 Dim objOutput As New TextBox
                 Dim lstBoxOutput As New ListBox
-                objOutput.Text = strOffice365Output.ToString
+                objOutput.Text = strOffice365Output
                 lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
                 For Each siUserinput In lstBoxOutput.Items
@@ -334,7 +334,7 @@ Partial Public Class Main
 
                 Dim objOutput As New TextBox
                 Dim lstBoxOutput As New ListBox
-                objOutput.Text = strOffice365Output.ToString
+                objOutput.Text = strOffice365Output
                 lstBoxOutput.Items.AddRange(objOutput.Text.Split(ControlChars.Cr))
 
                 For Each siUserinput In lstBoxOutput.Items

@@ -136,7 +136,7 @@ Partial Public Class Main
                 Dim objTextBox As New TextBox
                 Dim lstListBox As New ListBox
 
-                objTextBox.Text = strScriptOutput.ToString()
+                objTextBox.Text = strScriptOutput
                 ' The Trim checks below drop the empty pieces and leftover line-break characters
                 ' that this split leaves behind.
                 lstListBox.Items.AddRange(objTextBox.Text.Split(ControlChars.CrLf))
