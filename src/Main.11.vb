@@ -16,12 +16,6 @@ Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
 
-#Region "Declarations"
-
-
-
-
-#End Region
 #Region "Microsoft Folders"
     ''' <summary>
     ''' Fills lstFoldersUser with the user-created folders plus Inbox, Calendar and Contacts of the
@@ -653,9 +647,6 @@ Partial Public Class Main
 
 #End Region
 
-#Region "Declarations"
-
-#End Region
 
 
 End Class

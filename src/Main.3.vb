@@ -6,8 +6,6 @@ Imports Office365Manager.Encryption
 
 Partial Public Class Main
   Inherits System.Windows.Forms.Form
-#Region "Declaration"
-#End Region
   Private Function OpenInExcelByPowershell(ByVal strFileName As String) As String
     Dim Powershell As String = ""
 

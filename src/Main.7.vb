@@ -1,14 +1,6 @@
 Partial Public Class Main
     Inherits System.Windows.Forms.Form
 
-#Region " UI Items "
-
-#End Region
-
-#Region " Variables "
-
-#End Region
-
 #Region " Forwarding "
 
     '~~> Sub that will apply the forwarding options selected on the GUI
