@@ -1,5 +1,5 @@
 ''' <summary>
-''' Reads a CSV file into Module1's public arrays: row 0 holds the counts (lines, fields), row 1
+''' Reads a CSV file into the public arrays of CsvArrays: row 0 holds the counts (lines, fields), row 1
 ''' the header names, the data follows from row 2. Quoted fields may hold the separator, doubled
 ''' quotes and line breaks.
 ''' </summary>

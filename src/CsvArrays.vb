@@ -1,4 +1,4 @@
-Module Module1
+Module CsvArrays
     ''' <summary>
     ''' Results of the last CSV parse, shared by all handlers; header names sit in row 1.
     ''' </summary>
