@@ -1051,9 +1051,9 @@ Partial Class Main
         Me.txtUpdateUserOffice.Size = New System.Drawing.Size(203, 20)
         Me.txtUpdateUserOffice.TabIndex = 110
         Me.txtUpdateUserOffice.WordWrap = False
-        InitializeComponentPart2()
-        InitializeComponentPart3()
-        InitializeComponentPart4()
+        InitializeLoginExportAndPermissionLayout()
+        InitializePasswordForwardingAndSharedLayout()
+        InitializeReportsActionsAndScriptLayout()
     End Sub
 
 End Class

@@ -2,7 +2,7 @@ Partial Class Main
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerStepThrough()>
-    Private Sub InitializeComponentPart2()
+    Private Sub InitializeLoginExportAndPermissionLayout()
         '
         'txtUpdateUserDepartment
         '

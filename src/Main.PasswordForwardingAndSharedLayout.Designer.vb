@@ -5,7 +5,7 @@ Partial Class Main
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart3()
+    Private Sub InitializePasswordForwardingAndSharedLayout()
         Me.cmbFoldersAccessRights.Items.AddRange(New Object() {"Owner", "PublishingEditor", "Editor", "PublishingAuthor", "Author", "NonEditingAuthor", "Reviewer", "Contributor", "AvailabilityOnly", "LimitedDetails", "None"})
         Me.cmbFoldersAccessRights.Location = New System.Drawing.Point(163, 236)
         Me.cmbFoldersAccessRights.Name = "cmbFoldersAccessRights"

@@ -65,7 +65,7 @@ Partial Class Main
     Friend WithEvents UpdateUser As System.Windows.Forms.TabPage
     Friend WithEvents btnUpdateUserApplyUpdate As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart4()
+    Private Sub InitializeReportsActionsAndScriptLayout()
         '
         'GroupBox3
         '
